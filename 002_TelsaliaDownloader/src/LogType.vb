@@ -10,4 +10,5 @@ Public Enum LogType
     ''' </summary>
     [Error]
     Exception
+    Other
 End Enum
