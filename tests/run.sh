@@ -1,0 +1,27 @@
+#!/usr/bin/env bash
+# Builds everything and runs every test assembly under mono and Xvfb; ends with 'N passed, N failed'.
+set -uo pipefail
+cd "$(dirname "$0")/.."
+dotnet build CrossRide.slnx -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
+[ -f stubs/seed-registry.sh ] && bash stubs/seed-registry.sh
+display=:$(( 90 + RANDOM % 9 ))
+Xvfb "$display" -screen 0 1280x1024x24 >/dev/null 2>&1 &
+xvfb=$!
+trap 'kill $xvfb 2>/dev/null' EXIT
+sleep 1
+runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+dlls=$(grep -o 'tests/[A-Za-z]*/[A-Za-z]*\.vbproj' CrossRide.slnx | sed -E 's|tests/([A-Za-z]*)/.*|tests/\1/bin/Debug/net48/\1.dll|')
+DISPLAY=$display MONO_IOMAP=all timeout 1800 mono "$runner" $dlls -parallel none -noappdomain -xml TestResults.xml
+rc=$?
+read -r passed failed < <(python3 - <<'PY'
+import xml.etree.ElementTree as E
+try:
+    a = E.parse('TestResults.xml').getroot().findall('assembly')
+except Exception:
+    a = []
+print(sum(int(x.get('passed', 0)) for x in a), sum(int(x.get('failed', 0)) + int(x.get('errors', 0)) for x in a))
+PY
+)
+[ "$rc" -ne 0 ] && [ "$failed" -eq 0 ] && failed=1
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ]
