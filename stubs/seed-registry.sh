@@ -7,7 +7,7 @@
 # - HKCU Software\Microsoft\Windows\CurrentVersion\Internet Settings: the key, without ProxyServer.
 set -e
 browser=$(cd "$(dirname "$0")" && pwd)/browser.sh
-case $browser in *[A-Z]*) ln -sf "$browser" /tmp/gs-stub-browser.sh; browser=/tmp/gs-stub-browser.sh ;; esac
+case $browser in *[[:upper:]]*) ln -sf "$browser" /tmp/gs-stub-browser.sh; browser=/tmp/gs-stub-browser.sh ;; esac
 value() { # folder, default value
   mkdir -p "$1"
   printf '<values>\n<value name=""\ntype="string">%s</value>\n</values>\n' "$2" > "$1/values.xml"

@@ -17,7 +17,7 @@ Namespace My
         
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.CMNF0001.CMNF0001
+            Me.MainForm = Global.Telsalia.CrossRide.Main
         End Sub
     End Class
 End Namespace
