@@ -503,6 +503,12 @@ Public Class Config
             MyBase.New(builder)
         End Sub
 
+        Public ReadOnly Property Path As String
+            Get
+                Return GetField(Of String)("Path")
+            End Get
+        End Property
+
         Public ReadOnly Property Name As String
             Get
                 Return GetField(Of String)("Name")

@@ -44,9 +44,9 @@ Public Class CustomRadioButton
         Select Case Me.Direction
             Case RelayDirection.None
 
-            Case RelayDirection.Normal
+            Case RelayDirection.LeftToRight
                 Me.RelayControls.ForEach(Sub(c) c.Enabled = Me.Checked)
-            Case RelayDirection.Reverse
+            Case RelayDirection.RightToLeft
                 Me.RelayControls.ForEach(Sub(c) c.Enabled = Not Me.Checked)
         End Select
     End Sub

@@ -110,9 +110,9 @@ Public Class Gs_Cmn
     ''' </summary>
     Public Shared Sub WriteLog(ByVal content As Object, Optional ByVal type As LogType = LogType.Debug)
         Dim strLog As String = String.Empty
-        ' Only Debug, Info and Warning are written under their own name. Any other type is
-        ' logged as INFO.
-        Dim outputType As LogType = If({LogType.Debug, LogType.Info, LogType.Warning}.Contains(type), type, LogType.Info)
+        ' Only Debug, Info and Warning are written under their own name. Any other type
+        ' (Error, Exception) is logged as ERROR.
+        Dim outputType As LogType = If({LogType.Debug, LogType.Info, LogType.Warning}.Contains(type), type, LogType.Error)
         Try
             If String.IsNullOrWhiteSpace(DirSystemLog) = True Then
                 Exit Sub
@@ -387,6 +387,14 @@ Public Class ScheduleItem
     Public ReadOnly Property EndTime() As Date = Now
     Public ReadOnly Property Title() As String = String.Empty
     Public ReadOnly Property Note() As String = String.Empty
+    ''' <summary>
+    ''' 開始日時の表示文字列
+    ''' </summary>
+    Public ReadOnly Property StartDateTimeString() As String
+        Get
+            Return StartTime.ToString("yyyy/MM/dd HH:mm")
+        End Get
+    End Property
 
     Public Sub New(ByVal sid As Integer, ByVal isGroup As Boolean, ByVal startTime As Date, ByVal endTime As Date, ByVal title As String, ByVal note As String)
         Me.SID = sid

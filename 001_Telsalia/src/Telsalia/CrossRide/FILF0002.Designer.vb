@@ -32,7 +32,7 @@ Partial Class FILF0002
         Me.dgvFileIf = New System.Windows.Forms.DataGridView()
         Me.dgcICON = New System.Windows.Forms.DataGridViewImageColumn()
         Me.dgcNAME = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.dgcSTAT = New TELSALIA.CrossRide.DataGridViewProgressBarColumn()
+        Me.dgcSTAT = New Telsalia.LibraryCR.DataGridViewProgressBarColumn()
         Me.dgcPSID = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.dgcPATH = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.dgcGSDT = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -54,7 +54,7 @@ Partial Class FILF0002
         Me.pnlAction = New System.Windows.Forms.Panel()
         Me.pnlUpInfo = New System.Windows.Forms.Panel()
         Me.DataGridViewTextBoxColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.DataGridViewProgressBarColumn1 = New TELSALIA.CrossRide.DataGridViewProgressBarColumn()
+        Me.DataGridViewProgressBarColumn1 = New Telsalia.LibraryCR.DataGridViewProgressBarColumn()
         Me.DataGridViewTextBoxColumn2 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.pnlInsert = New System.Windows.Forms.Panel()
         Me.pnlInInfo = New System.Windows.Forms.Panel()
@@ -157,7 +157,7 @@ Partial Class FILF0002
         '
         Me.dgcSTAT.HeaderText = "状態"
         Me.dgcSTAT.Maximum = 100
-        Me.dgcSTAT.Mimimum = 0
+        Me.dgcSTAT.Minimum = 0
         Me.dgcSTAT.Name = "dgcSTAT"
         Me.dgcSTAT.ReadOnly = True
         Me.dgcSTAT.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
@@ -355,7 +355,7 @@ Partial Class FILF0002
         '
         Me.DataGridViewProgressBarColumn1.HeaderText = "状態"
         Me.DataGridViewProgressBarColumn1.Maximum = 100
-        Me.DataGridViewProgressBarColumn1.Mimimum = 0
+        Me.DataGridViewProgressBarColumn1.Minimum = 0
         Me.DataGridViewProgressBarColumn1.Name = "DataGridViewProgressBarColumn1"
         Me.DataGridViewProgressBarColumn1.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         Me.DataGridViewProgressBarColumn1.Width = 76
@@ -460,7 +460,7 @@ Partial Class FILF0002
     Friend WithEvents dgvFileIf As System.Windows.Forms.DataGridView
     Friend WithEvents pnlUpInfo As System.Windows.Forms.Panel
     Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents DataGridViewProgressBarColumn1 As TELSALIA.CrossRide.DataGridViewProgressBarColumn
+    Friend WithEvents DataGridViewProgressBarColumn1 As Telsalia.LibraryCR.DataGridViewProgressBarColumn
     Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents pnlInsert As System.Windows.Forms.Panel
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
@@ -468,7 +468,7 @@ Partial Class FILF0002
     Friend WithEvents pnlInInfo As System.Windows.Forms.Panel
     Friend WithEvents dgcICON As System.Windows.Forms.DataGridViewImageColumn
     Friend WithEvents dgcNAME As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents dgcSTAT As TELSALIA.CrossRide.DataGridViewProgressBarColumn
+    Friend WithEvents dgcSTAT As Telsalia.LibraryCR.DataGridViewProgressBarColumn
     Friend WithEvents dgcPSID As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents dgcPATH As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents dgcGSDT As System.Windows.Forms.DataGridViewTextBoxColumn

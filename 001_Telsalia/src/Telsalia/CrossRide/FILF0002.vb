@@ -972,7 +972,7 @@ Public Class FILF0002
         Dim clmProgress As DataGridViewProgressBarCell
 
         clmProgress = DirectCast(dgvFileIf(dgcSTAT.Index, p_intRow), DataGridViewProgressBarCell)
-        clmProgress.Mimimum = 0
+        clmProgress.Minimum = 0
         ' Base steps are 2, plus 1 for a file or plus LF_GetAllFileCount for a folder.
         clmProgress.Maximum = 2
         clmProgress.Value = 0
@@ -1263,10 +1263,10 @@ Public Class FILF0002
                 ' entry being replaced to update.do.
                 If p_blnIsAdd Then
                     pdp.Add("fdrParentSid", p_strUpdSid)
-                    pdp.AddFormFile("uploadFile", p_strUpPath)
+                    pdp.AddFile("uploadFile", p_strUpPath)
                 Else
                     pdp.Add("fdrSid", p_strUpdSid)
-                    pdp.AddFormFile("uploadFile", p_strUpPath)
+                    pdp.AddFile("uploadFile", p_strUpPath)
                 End If
 
                 strURL = String.Format("{0}{1}URL:{2}{1}POS:{3}{1}", "ファイル管理ファイルアップロード", Environment.NewLine, GS_WEB.GetUrl(If(p_blnIsAdd, "api/file/add.do?", "api/file/update.do?")), pdp.ToString)

@@ -45,6 +45,20 @@ Partial Public Class FileManager
         Lock = 256
     End Enum
 
+    ''' <summary>
+    ''' imgDirFile のイメージ種別(インデックス順)
+    ''' </summary>
+    Private Enum ImageType As Integer
+        Cabinet
+        FolderClose
+        FolderOpen
+        FolderList
+        FileList
+        LockList
+        ShortcutFolder
+        ShortcutFile
+    End Enum
+
 #End Region
 
 #Region "Win32API構造体宣言"
@@ -201,7 +215,7 @@ Partial Public Class FileManager
 
                         Catch ioex As IOException
                             '(Exception)対象ファイルは既にロック中のため上書きコピーできない場合
-                            Gs_Cmn.WriteLog(ioex, LogType.WARN)
+                            Gs_Cmn.WriteLog(ioex, LogType.Warning)
                             ' A failed copy is reported but does not stop the loop, and the item
                             ' is still recorded with this path.
                             Dim fname As String = Path.GetFileName(fileName)
@@ -290,7 +304,7 @@ Partial Public Class FileManager
             ' Source carries the file path set by UploadChangedFile.
             DisplayConnectError(ex.InnerException, MSG_UPLOAD_ERR, ex.Source)
         Catch ex As Exception
-            Gs_Cmn.WriteLog(ex, LogType.WARN)
+            Gs_Cmn.WriteLog(ex, LogType.Warning)
         Finally
             ' This runs for every event, including ones where LockForm was never called.
             UnLockForm()
@@ -353,8 +367,8 @@ Partial Public Class FileManager
             End If
 
             ' The size check comes after backup and confirmation. An oversized file returns False
-            ' with the form left unlocked.
-            If MaxFileSize < Gs_Cmn.GetFileSize(inf.FilePath) Then 'ファイルサイズが大きい場合
+            ' with the form left unlocked. While the limit is not loaded (0) the server decides.
+            If MaxFileSize > 0 AndAlso MaxFileSize < Gs_Cmn.GetFileSize(inf.FilePath) Then 'ファイルサイズが大きい場合
                 'アップロードしない
                 Gs_Cmn.ShowMessageBoxEx(Me, String.Format(FMT_ERROR_OVERFLOW_FIL, Gs_Cmn.GetDisplayFileSize(MaxFileSize, FileSizeUnit.MB, False)), "エラー", MessageBoxIcon.Exclamation)
                 Return False
@@ -416,7 +430,7 @@ Partial Public Class FileManager
             Throw New CrossRideException(ex) With {.Source = inf.FilePath}
 
         Catch ex As Exception
-            Gs_Cmn.WriteLog(ex, LogType.WARN)
+            Gs_Cmn.WriteLog(ex, LogType.Warning)
             Throw New CrossRideException(ex) With {.Source = inf.FilePath}
 
         End Try

@@ -10,10 +10,6 @@ Partial Public Class FileManager
 
 #Region "宣言"
 
-    Protected Const HDF_SORTUP = 1024
-    Protected Const HDF_SORTDOWN = 512
-    Protected Const LVM_GETHEADER As Integer = &H101F
-
     Private Function Header_GetItem(hwnd As IntPtr, index As Integer, ByRef phdi As HDITEM) As Boolean
         Return SendMessage(hwnd, &H120B, index, phdi)
     End Function
@@ -325,7 +321,7 @@ Partial Public Class FileManager
 
     Private Sub LvwDirectory_ColumnClick(sender As Object, e As ColumnClickEventArgs) _
         Handles lvwDirectory.ColumnClick
-        Dim hwnd As IntPtr = ListView_GetHeader(lvwDirectory.Handle)
+        Dim hwnd As IntPtr
         Dim hdi As New HDITEM
         Dim lsc As ListViewItemExComparer
 
@@ -336,6 +332,7 @@ Partial Public Class FileManager
             If e.Column >= 0 Then lsc.Column = e.Column
             lvwDirectory.Sort()
 
+            hwnd = ListView_GetHeader(lvwDirectory.Handle)
             For Each header As ColumnHeader In lvwDirectory.Columns
                 hdi.mask = 4
                 ' The header is read first so that flags outside the two sort bits are written
@@ -358,6 +355,8 @@ Partial Public Class FileManager
                 Header_SetItem(hwnd, header.Index, hdi)
             Next
 
+        Catch ex As EntryPointNotFoundException
+            ' user32 is not there (Mono): the list is sorted without the header arrows.
         Catch ex As Exception
             WriteLog(ex, LogType.Error)
 

@@ -32,7 +32,7 @@ Namespace Telsalia.CrossRide
                 ' All returns True on an empty sequence, so the count check is what keeps lock,
                 ' unlock and delete off when nothing is selected.
                 Dim canLockControl As Boolean = If(SelectedListItems.Count > 0, SelectedListItems.All(Function(i) i.IsFile AndAlso i.IsWritable), False) 'ファイルかつ書き込み権のあるアイテムのみ選択
-                Dim canMove As Boolean = SelectedListItems.Count.Equals(1) AndAlso FocusedListItem.IsFile                                              'ファイルで必ず１つ選択
+                Dim canMove As Boolean = SelectedListItems.Count.Equals(1) AndAlso If(FocusedListItem?.IsFile, False)                                            'ファイルで必ず１つ選択
 
 
                 ' Every context menu item is disabled first, and the branches below only switch on
@@ -226,9 +226,9 @@ Namespace Telsalia.CrossRide
         Private Sub LockForm()
             Me.Cursor = Cursors.WaitCursor
             Me.UseWaitCursor = True
-            ' Must be balanced by the ResumeLayout in UnLockForm, so every LockForm call needs a
-            ' matching UnLockForm call.
-            Me.SuspendLayout()
+            ' Nested calls (a command that refreshes) suspend only once, so the one UnLockForm of
+            ' the event handler resumes the layout.
+            If tlpBase.Enabled Then Me.SuspendLayout()
 
             tlpBase.Enabled = False
             IsUserEvent = False                         '//※tlpBase.Enabledに値がセットされなあめ下線表示消える
@@ -308,7 +308,7 @@ Namespace Telsalia.CrossRide
                     ' same columns for every row.
                     oItem.SubItems.Add(String.Empty)
                 Else
-                    oItem.SubItems.Add(Gs_Cmn.GetDisplayFileSize(CLng(rw.Field(Of String)("FileSize")), FileSizeUnit.Kibi, True))
+                    oItem.SubItems.Add(Gs_Cmn.GetDisplayFileSize(CLng(rw.Field(Of String)("FileSize")), FileSizeUnit.KB, True))
                 End If
                 oItem.SubItems.Add(rw.Field(Of String)("FdrEdate"))
                 oItem.SubItems.Add(rw.Field(Of String)("LockUsrName"))
@@ -444,7 +444,7 @@ Namespace Telsalia.CrossRide
                 If cabinet Is Nothing Then Exit Sub
 
                 Dim table As DataTable
-                table = source.Tables.OfType(Of DataTable).FirstOrDefault(Function(t) t.TableName.Equals(String.Format("{0}_{1}", InfoMode.Directory, cabinet.CabinetSID)))
+                table = source.Tables.OfType(Of DataTable).FirstOrDefault(Function(t) t.TableName.Equals(String.Format("{0}_{1}", InfoMode.DirTree, cabinet.CabinetSID)))
                 If table Is Nothing Then Exit Sub
 
                 table.Columns.Add("FdrLevel_i", GetType(Integer))
@@ -526,8 +526,7 @@ Namespace Telsalia.CrossRide
                     ' The leading separator link has no Name and no node attached.
                     links.Insert(0, New LinkLabel With {.AutoSize = True, .LinkBehavior = LinkBehavior.NeverUnderline, .Text = tvwDirectory.PathSeparator, .Margin = New Padding(0)})
                     links.ForEach(Sub(l)
-                                      AddHandler l.LinkClicked, AddressOf LnkDirectory_LinkClicked
-                                      AddHandler l.MouseDown, AddressOf LnkDirectory_MouseDown
+                                      AddHandler l.LinkClicked, AddressOf FlpAddress_Labels_LinkClicked
                                       flpAddress.Controls.Add(l)
                                   End Sub)
                 End If

@@ -48,7 +48,7 @@ Partial Public Class FileManager
                     item.SubItems.Add(String.Empty)
                 Else
                     ' Sizes are shown in kilobyte units.
-                    item.SubItems.Add(Gs_Cmn.GetDisplayFileSize(CLng(dr.Field(Of String)("FileSize")), FileSizeUnit.Kilo, True))
+                    item.SubItems.Add(Gs_Cmn.GetDisplayFileSize(CLng(dr.Field(Of String)("FileSize")), FileSizeUnit.KB, True))
                 End If
                 '更新日時
                 item.ToolTipText = item.ElementPath
@@ -127,7 +127,7 @@ Partial Public Class FileManager
             End With
             Return True
         Catch ex As Exception
-            Gs_Cmn.WriteLog(ex, LogType.Err)
+            Gs_Cmn.WriteLog(ex, LogType.Error)
             Gs_Cmn.ShowMessageBoxEx(Me, "ダウンロードファイルのオープンに失敗しました。", "エラー", MessageBoxIcon.Error)
             Return False
         End Try
@@ -178,7 +178,7 @@ Partial Public Class FileManager
             End If
         Catch ex As Exception
             ' Watcher failures are only logged, so callers never see an exception from here.
-            Gs_Cmn.WriteLog(ex, LogType.Err)
+            Gs_Cmn.WriteLog(ex, LogType.Error)
         End Try
     End Sub
 
@@ -203,8 +203,15 @@ Partial Public Class FileManager
                 })
             End If
         Catch ex As Exception
-            Gs_Cmn.WriteLog(ex, LogType.Err)
+            Gs_Cmn.WriteLog(ex, LogType.Error)
         End Try
+    End Sub
+
+    ''' <summary>ダウンロードしたファイルをウォッチ対象に加えて開く</summary>
+    ''' <param name="kvp">アイテム情報とダウンロード先パス</param>
+    Private Sub OpenFile(ByVal kvp As KeyValuePair(Of ListViewItemEx, String))
+        UpdateWatchList(kvp.Key, kvp.Value, True)
+        OpenDownloadFile(kvp.Value)
     End Sub
 
     ''' <summary>
@@ -215,7 +222,7 @@ Partial Public Class FileManager
             'フォルダツリー表示
             Await RefreshData(Nothing, InfoMode.DirTree, True)
         Catch ex As Exception
-            Gs_Cmn.WriteLog(ex, LogType.Err)
+            Gs_Cmn.WriteLog(ex, LogType.Error)
         Finally
             'フォームロックを解除する
             Call UnLockForm()
@@ -265,25 +272,12 @@ Partial Public Class FileManager
                 Await RefreshData(Nothing, InfoMode.DirTree, False)
             End If
         Catch ex As Exception
-            Gs_Cmn.WriteLog(ex, LogType.Err)
+            Gs_Cmn.WriteLog(ex, LogType.Error)
         Finally
             'フォームロックを解除する
             Call UnLockForm()
         End Try
     End Sub
-
-#Region "File Watcher"
-    Protected Property FileWatcher As FileSystemWatcher
-    Protected ReadOnly Property WatchList As List(Of WatcherListInfo)
-#End Region
-
-#Region "Lockable File option"
-    Public Property FGDSD_FIL As Integer
-    Public Property FGUPD_FIL As Integer
-
-    Protected Property IsLockable As Boolean
-    Protected Property IsWritable As Boolean?
-#End Region
 
 End Class
 End Namespace

@@ -117,7 +117,7 @@ Partial Public Class FileManager
 
                 ' With no table returned, every item is added without any duplicate check.
                 If ResultDataSet.Tables.Count.Equals(0) Then
-                    targetInfos.ForEach(Sub(i) i.Command = UploadCommand.Add)
+                    targetInfos.ForEach(Sub(i) i.Command = UploadCommand.NewRegist)
                 Else
                     Dim targetTable As DataTable = ResultDataSet.Tables($"{InfoMode.DirList}_{ActiveDirSIDs.FirstOrDefault}")
                     ' Counts the dropped items that clash with an existing entry, minus one for
@@ -132,12 +132,12 @@ Partial Public Class FileManager
                         Dim Duplications As DataRow() = targetTable.Select($"FdrKbn = '{If(targetInfo.IsFile, 1, 0)}' And FdrName = '{If(targetInfo.Name, String.Empty).Replace("'", "''")}'")
 
                         If Duplications.Count.Equals(0) Then '一致するものがない場合、追加処理として登録
-                            targetInfo.Command = UploadCommand.Add
+                            targetInfo.Command = UploadCommand.NewRegist
                         ElseIf IsOverwriteAll AndAlso Duplications.Count.Equals(1) Then '上書き全てにチェックされている場合、上書き処理に変換する
                             targetInfo.Command = OverwriteCommand
                             ' A command with the Add flag gets an empty SID so it is stored as a
                             ' new entry. Otherwise it targets the matching row's FdrSid.
-                            targetInfo.SID = If(OverwriteCommand.HasFlag(UploadCommand.Add), String.Empty, Duplications.First.Field(Of String)("FdrSid"))
+                            targetInfo.SID = If(OverwriteCommand.HasFlag(UploadCommand.NewRegist), String.Empty, Duplications.First.Field(Of String)("FdrSid"))
                             confirmTargetCount = confirmTargetCount - 1
                         Else
 

@@ -84,11 +84,9 @@ Partial Public Class FileManager
                 End If
             Next
             If Not String.IsNullOrWhiteSpace(path) Then
-                ' The local path is path + ElementPath with '/' turned into '\' + Name, e.g.
-                ' "C:\dl\" + "docs/a/" + "x.txt" gives "C:\dl\docs\a\x.txt", so path must end with
-                ' a separator.
+                ' The local path is the one Download writes: path + CreatePath(item).
                 CType(files.ToDictionary(
-                        Function(i) i, Function(i) $"{path}{i.ElementPath.Replace("/"c, "\"c).Substring(0)}{i.Name}"), IEnumerable).
+                        Function(i) i, Function(i) IO.Path.Combine(path, CreatePath(i))), IEnumerable).
                         Cast(Of KeyValuePair(Of ListViewItemEx, String)).
                         Where(Function(kvp) My.Computer.FileSystem.FileExists(kvp.Value)).ToList.
                         ForEach(Sub(kvp) existItems.Add(kvp.Key, kvp.Value))

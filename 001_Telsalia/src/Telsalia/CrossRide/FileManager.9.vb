@@ -100,7 +100,7 @@ Namespace Telsalia.CrossRide
                 Catch ex As CrossRideException
                     ' Failures from GetFileManageData arrive wrapped in CrossRideException and are
                     ' shown to the user. Other errors are only logged.
-                    DisplayConnectError(ex.InnerException, MSG_DOWNLOAD_ERR, "")
+                    DisplayConnectError(ex.InnerException, MSG_REFRESH_ERR, "")
                     Return False
                 Catch ex As Exception
                     WriteLog(ex, LogType.Error)

@@ -105,42 +105,6 @@ Partial Public Class FileManager
 #End Region
 #End Region
 
-#Region "＜変数定義＞"
-    ''' <summary>自分自身を呼び出したフォーム</summary>
-    Private Property MainWindow As Main
-
-    ''' <summary>トークン管理情報</summary>
-    Private Property TokenManager As LibraryCR.TokenManager
-
-    ''' <summary>[変数]ファイル監視を行うファイル情報</summary>
-    Private Property WatchList As List(Of WatcherListInfo)
-
-    ''' <summary>[変数]イベント実行判別用フラグ(True:ユーザーイベント False:自動実行)</summary>
-    Private Property IsUserEvent As Boolean
-
-    ''' <summary>[変数]フォルダー書込み権限</summary>
-    Private Property IsWritable As Boolean?
-
-    ''' <summary>[変数]ファイル最大サイズ</summary>
-    Private Property MaxFileSize As Long
-
-    ''' <summary>[変数]表示している書庫名</summary>
-    Private Property ActiveCabinet As TreeNodeEx
-
-    ''' <summary>[変数]表示している頻度項目のインデックス(0:ディレクトリ一覧 or 1:ショートカット一覧)</summary>
-    Private Property ActiveIndex As Integer
-
-    ''' <summary>[変数]表示している複数のフォルダーのcurSID情報(正式な複数フォルダー形式ではなく表示用)</summary>
-    Private Property ActiveDirSIDs As List(Of String)
-
-    ''' <summary>[変数]保存済みフォルダー情報</summary>
-    Private Property SaveDirs As Dictionary(Of String, ListViewItemEx)
-
-    ''' <summary>[変数]保存されているパス</summary>
-    Private Property SavePath As String
-
-#End Region
-
     ''' <summary>ウィンドウへメッセージを送信する</summary>
     <DllImport("user32.dll", EntryPoint:="SendMessageW", ExactSpelling:=True, CharSet:=CharSet.Unicode)>
     Private Shared Function SendMessage(ByVal hwnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As IntPtr) As IntPtr

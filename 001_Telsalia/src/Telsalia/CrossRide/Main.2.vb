@@ -26,6 +26,14 @@ Namespace Telsalia.CrossRide
         Public Sub New()
             InitializeComponent()
 
+            _TokenManager = New TokenManager With {.Owner = Me}
+            _UsablePlugins = New Dictionary(Of String, CustomButton)
+            _RemindPlugins = New Dictionary(Of String, Integer)
+            _ScheduleList = New List(Of ScheduleItem)
+            _ScheduleDialogs = New List(Of ScheduleDialog)
+            ' Empty until a settings file is read; SaveToXml adds the row on first save.
+            ConfigTable = New Config.MainDataTable
+
             ' Each menu button owns exactly one page panel. BtnXX_Click relies on this map to show
             ' one page at a time.
             _PageIndexes = New Dictionary(Of CustomButton, Panel) From {
@@ -53,6 +61,7 @@ Namespace Telsalia.CrossRide
             ' later toast calls are skipped.
             Try
                 ToastNotificationManagerCompat.History.Clear()
+                _AvailableToast = True
             Catch ex As Exception
                 _AvailableToast = False
             End Try
@@ -122,7 +131,7 @@ Namespace Telsalia.CrossRide
                     Try
                         My.Computer.FileSystem.DeleteFile(KickHtmlPath)
                     Catch ex As Exception
-                        Gs_Cmn.WriteLog(ex, LogType._Error)
+                        Gs_Cmn.WriteLog(ex, LogType.Error)
                     End Try
                 End If
 
@@ -169,7 +178,7 @@ Namespace Telsalia.CrossRide
                                                                            dlg = Nothing
                                                                        End Sub)
             Catch ex As Exception
-                Gs_Cmn.WriteLog(ex, LogType._Error)
+                Gs_Cmn.WriteLog(ex, LogType.Error)
             End Try
         End Sub
 
@@ -232,11 +241,11 @@ Namespace Telsalia.CrossRide
 
         Private Sub BtnVersion_Click(sender As Object, e As System.EventArgs) Handles btnVersion.Click
             Try
-                Using dlgDate As New VersionDialog(TokenManager.VersionString)
+                Using dlgDate As New VERINFO(TokenManager.VersionString)
                     dlgDate.ShowDialog(Me)
                 End Using
             Catch ex As Exception
-                Gs_Cmn.WriteLog(ex, LogType._Error)
+                Gs_Cmn.WriteLog(ex, LogType.Error)
             End Try
         End Sub
 
@@ -254,7 +263,7 @@ Namespace Telsalia.CrossRide
                 ' saver through default window processing. PostMessage returns without waiting.
                 PostMessage(Me.Handle.ToInt32, WM_SYSCOMMAND, SC_SCREENSAVE, 0)
             Catch ex As Exception
-                Gs_Cmn.WriteLog(ex, LogType._Error)
+                Gs_Cmn.WriteLog(ex, LogType.Error)
             End Try
         End Sub
 
@@ -273,10 +282,11 @@ Namespace Telsalia.CrossRide
 
                 ' The selection is copied first because removing items changes SelectedItems
                 ' during the loop.
+                ' The lists are views filtered by NoticeFlg, so flipping the flag moves the row
+                ' (0: notified list, 1: not notified list).
                 a_ListBox.SelectedItems.Cast(Of DataRowView).ToList.ForEach(Sub(drv)
-                                                                                Dim a_ListBox2 As ListBox = If(sender Is btnNotice, lbxNotice, lbxUnNotice)
-                                                                                a_ListBox2.Items.Add(drv)
-                                                                                a_ListBox.Items.Remove(drv)
+                                                                                drv("NoticeFlg") = If(sender Is btnNotice, 0, 1)
+                                                                                drv.EndEdit()
                                                                             End Sub)
 
                 lbxNotice.SelectedItems.Clear()
@@ -288,7 +298,7 @@ Namespace Telsalia.CrossRide
 
                 ConfigChanged = True
             Catch ex As Exception
-                Gs_Cmn.WriteLog(ex, LogType._Error)
+                Gs_Cmn.WriteLog(ex, LogType.Error)
             Finally
                 a_ListBox.ResumeLayout()
             End Try
@@ -319,11 +329,87 @@ Namespace Telsalia.CrossRide
             End Try
         End Sub
 
+        ''' <summary>
+        ''' 適用: checks the input, hands the connection settings to the token manager, saves and
+        ''' reloads the settings file, then fetches the server data again. False when the input
+        ''' check refuses.
+        ''' </summary>
+        Private Async Function ApplyConfig() As Task(Of Boolean)
+            Try
+                LockForm()
+                If Not CheckInputSave() Then Return False
+
+                TokenManager.GSessionURL(False) = Gs_Web.GetURL(cmbURL1.Text, txbURL2.Text)
+                TokenManager.ProxyAddress(False) = GetProxyAddress()
+                TokenManager.UserID(False) = txbIDUSR.Text
+                TokenManager.Password(False) = txbPSWRD.Text
+                ' A changed server, user or password needs a new login.
+                If RequireReAuthentication Then
+                    TokenManager.Token(False) = String.Empty
+                    TokenManager.UserSID(False) = -1
+                    TokenManager.UserName(False) = String.Empty
+                End If
+
+                SaveToXml()
+                LoadFromXml()
+                Await GetGsData(GetDataMode.RefreshData, False)
+                lblUserName.Text = TokenManager.UserName(False)
+                DisplayUsablePages()
+                SetEnabledContextMenu(True)
+                SetAccountListDataSource()
+
+                If Not IsLicenced Then
+                    WriteLog("ライセンスの有効期限が切れているか、登録されていません。", LogType.Info)
+                    Using frm As New LicenseErrorDialog
+                        frm.ShowDialog(Me)
+                    End Using
+                End If
+                Return True
+            Catch ex As CrossRideException
+                If TypeOf ex.InnerException Is GsApiTokenException OrElse TypeOf ex.InnerException Is GsApiException Then
+                    DisplayConnectError(ex.InnerException.Message)
+                Else
+                    DisplayConnectError(Gs_Web.GetSvErrMessage(ex.InnerException))
+                End If
+                Return True
+            Catch ex As Exception
+                Gs_Cmn.WriteLog(ex, LogType.Error)
+                Gs_Cmn.ShowMessageBoxEx(Me, ex.Message, "更新エラー", MessageBoxIcon.Error)
+                Return False
+            Finally
+                UnLockForm()
+            End Try
+        End Function
+
+        Private Async Sub BtnSave_Click(sender As Object, e As System.EventArgs) Handles btnSave.Click
+            Await ApplyConfig()
+        End Sub
+
+        Private Async Sub BtnOK_Click(sender As Object, e As System.EventArgs) Handles btnOK.Click
+            ' Only a refused input keeps the window open.
+            If Await ApplyConfig() Then SwitchActiveStatus(False)
+        End Sub
+
+        Private Sub BtnCancel_Click(sender As Object, e As System.EventArgs) Handles btnCancel.Click
+            Try
+                ' The edits are dropped: the controls are filled again from the saved file.
+                SwitchActiveStatus(False)
+                InitializeConfig()
+                LoadFromXml()
+                If WebMailAccounts IsNot Nothing Then AccListSource = WebMailAccounts.Copy()
+                SetAccountListDataSource()
+                ConfigChanged = False
+                RequireReAuthentication = False
+            Catch ex As Exception
+                Gs_Cmn.WriteLog(ex, LogType.Error)
+            End Try
+        End Sub
+
         Private Sub BtnShutdown_Click(sender As Object, e As System.EventArgs) Handles btnShutdown.Click
             Try
                 Me.Close()
             Catch ex As Exception
-                Gs_Cmn.WriteLog(ex, LogType._Error)
+                Gs_Cmn.WriteLog(ex, LogType.Error)
             End Try
         End Sub
 
@@ -362,7 +448,7 @@ Namespace Telsalia.CrossRide
                     FileConsole.Show()
                 End If
             Catch ex As Exception
-                Gs_Cmn.WriteLog(ex, LogType._Error)
+                Gs_Cmn.WriteLog(ex, LogType.Error)
             End Try
         End Sub
 
@@ -398,7 +484,7 @@ Namespace Telsalia.CrossRide
                     Me.Close()
                 End If
             Catch ex As Exception
-                Gs_Cmn.WriteLog(ex, LogType._Error)
+                Gs_Cmn.WriteLog(ex, LogType.Error)
             End Try
         End Sub
 #End Region
@@ -435,17 +521,17 @@ Namespace Telsalia.CrossRide
                     End If
 
                     ' Group entries are never announced. An entry whose start matches several
-                    ' target minutes gets one notification per match.
+                    ' target minutes gets one notification, for the first match.
                     ScheduleList _
                         .Where(Function(s) Not s.IsGroup) _
                         .ToList _
                         .ForEach(Sub(item)
                                      For Each d As Date In a_RemindDatetimes
 
-                                         If item.DMA_DTESTR.EqualsByMinute(d) Then
+                                         If item.StartTime.EqualsByMinute(d) Then
                                              Dim a_FormTitle As String = item.StartDateTimeString
-                                             ShowBubbleInfo("「" & item.SCD_CLASSC & "」" & a_FormTitle & "の15分前です。", a_FormTitle & "の予定です。", item)
-                                             Continue For
+                                             ShowBubbleInfo("「" & item.Title & "」" & a_FormTitle & "の" & DateDiff(DateInterval.Minute, LastCheckTime, d) & "分前です。", a_FormTitle & "の予定です。", item)
+                                             Exit For
                                          End If
 
                                      Next
@@ -454,7 +540,68 @@ Namespace Telsalia.CrossRide
                 End If
 
             Catch ex As Exception
-                Gs_Cmn.WriteLog(ex, LogType._Error)
+                Gs_Cmn.WriteLog(ex, LogType.Error)
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' 未読件数の確認: the counts of the areas whose notice is on; any count above 0 gives an
+        ''' Information notice, which opens the reminder dialog.
+        ''' </summary>
+        Private Async Sub TimRefresh_Tick(sender As System.Object, e As System.EventArgs) Handles timRefresh.Tick
+            If Not IsLicenced OrElse IsBusyRefresh OrElse ConfigRow Is Nothing Then Exit Sub
+
+            Try
+                If Not Await GetGsData(GetDataMode.Schedule Or GetDataMode.RemindCheck, False) Then Exit Sub
+                If Not RemindPlugins.Values.Any(Function(count) count > 0) Then Exit Sub
+
+                Dim a_Text As String = "未読の情報があります。" & Environment.NewLine & "クリックすると一覧を表示します。"
+                If AvailableToast Then
+                    Dim builder As New ToastContentBuilder
+                    builder.AddArgument(TOAST_ARGUMENT_KEY_TYPE, ToastTag.Information.ToString).AddText("CrossRide 未読通知").AddText(a_Text).Show()
+                Else
+                    nicNotify.Tag = New ToastArguments() From {
+                        {TOAST_ARGUMENT_KEY_TYPE, ToastTag.Information.ToString}
+                    }
+                    nicNotify.ShowBalloonTip(10000, "CrossRide 未読通知", a_Text, ToolTipIcon.Info)
+                End If
+            Catch ex As CrossRideException
+                If TypeOf ex.InnerException Is GsApiTokenException OrElse TypeOf ex.InnerException Is GsApiException Then
+                    DisplayConnectError(ex.InnerException.Message)
+                Else
+                    DisplayConnectError(Gs_Web.GetSvErrMessage(ex.InnerException))
+                End If
+            Catch ex As Exception
+                Gs_Cmn.WriteLog(ex, LogType.Error)
+            End Try
+        End Sub
+
+        ''' <summary>
+        ''' スクリーンセーバーの開始・終了で在席状況を更新します。
+        ''' </summary>
+        Private Async Sub TimScreenSaver_Tick(sender As System.Object, e As System.EventArgs) Handles timScreenSaver.Tick
+            If Not IsLicenced OrElse ConfigRow Is Nothing Then Exit Sub
+
+            Dim a_Running As Boolean = False
+            Try
+                SystemParametersInfo(SPI_GETSCREENSAVERRUNNING, 0, a_Running, 0)
+            Catch ex As DllNotFoundException
+                ' Without user32 (not Windows) the screen saver state can't be read: nothing to do.
+                Exit Sub
+            End Try
+
+            Try
+                ' Only a change since the last tick updates the presence.
+                If a_Running = IsScreenSaverRunning Then Exit Sub
+                IsScreenSaverRunning = a_Running
+
+                If a_Running AndAlso ConfigRow.DMA_SCSTR.Equals(1) Then
+                    Await UpdateZaiStatusAsync(ConfigRow.DMA_KBZAI_SST, ConfigRow.DMA_FGCOM_SST, ConfigRow.DMA_NMCOM_SST, cbxSCSTR.Text, False)
+                ElseIf Not a_Running AndAlso ConfigRow.DMA_SCEND.Equals(1) Then
+                    Await UpdateZaiStatusAsync(ConfigRow.DMA_KBZAI_SEN, ConfigRow.DMA_FGCOM_SEN, ConfigRow.DMA_NMCOM_SEN, cbxSCEND.Text, False)
+                End If
+            Catch ex As Exception
+                Gs_Cmn.WriteLog(ex, LogType.Error)
             End Try
         End Sub
 
@@ -467,7 +614,7 @@ Namespace Telsalia.CrossRide
                 Dim ToastArg As ToastArguments = ToastArguments.Parse(e.Argument)
                 OpenNotifyDialog(ToastArg)
             Catch ex As Exception
-                Gs_Cmn.WriteLog(ex, LogType._Error)
+                Gs_Cmn.WriteLog(ex, LogType.Error)
             End Try
         End Sub
 
@@ -480,7 +627,7 @@ Namespace Telsalia.CrossRide
                 Dim ToastArg As ToastArguments = CTypeDynamic(Of ToastArguments)(nicNotify.Tag)
                 OpenNotifyDialog(ToastArg)
             Catch ex As Exception
-                Gs_Cmn.WriteLog(ex, LogType._Error)
+                Gs_Cmn.WriteLog(ex, LogType.Error)
             End Try
         End Sub
 #End Region
@@ -491,9 +638,9 @@ Namespace Telsalia.CrossRide
             Select Case m.Msg
                 Case WM_NCPAINT
                     If Not [DesignMode] Then
-                        ' DWM exists only from Windows major version 6, and composition can be
-                        ' turned off, so both are checked before any Dwm call.
-                        If Not (Environment.OSVersion.Version.Major < 6) Then
+                        ' DWM exists only on Windows from major version 6, and composition can be
+                        ' turned off, so all are checked before any Dwm call.
+                        If Environment.OSVersion.Platform = PlatformID.Win32NT AndAlso Not (Environment.OSVersion.Version.Major < 6) Then
                             Dim a_Enabled As Boolean = False
 
                             DwmIsCompositionEnabled(a_Enabled)

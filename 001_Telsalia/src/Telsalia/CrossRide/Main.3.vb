@@ -394,7 +394,9 @@ Partial Public Class Main
             SuspendLayout()
             '　アクティブの場合
             If isActive Then
-                ShowInTaskbar = True        'タスクバーに表示
+                ' ShowInTaskbar recreates the window; Mono's X11 driver spins on that for this form, so
+                ' the taskbar entry is switched on Windows only.
+                If Environment.OSVersion.Platform = PlatformID.Win32NT Then ShowInTaskbar = True        'タスクバーに表示
                 Visible = True              '表示状態中なら意味がないが、
                 If WindowState.Equals(FormWindowState.Minimized) Then WindowState = FormWindowState.Normal       '　最小化していた場合は中間化
                 ' Form.Opacity runs from 0 to 1 and larger values are clamped, so 100 gives a
@@ -404,7 +406,7 @@ Partial Public Class Main
             Else
                 Opacity = 0                         '透明度を0に
                 WindowState = FormWindowState.Minimized     '最小化してタスクバーにも表示しないように
-                ShowInTaskbar = False
+                If Environment.OSVersion.Platform = PlatformID.Win32NT Then ShowInTaskbar = False
                 Me.Visible = False                  '表示状態を解除
             End If
         Catch ex As Exception : Throw
@@ -522,9 +524,7 @@ Partial Public Class Main
                 AddArgument("StartTime", item.StartTime.ToString).
                 AddArgument("EndTime", item.EndTime.ToString).
                 AddArgument("Note", item.Note).
-                Show(Sub(temp)
-                         temp.Tag = $"{item.SID}{item.IsGroup}{item.Title}{item.StartTime}{item.EndTime}{item.Note}"
-                     End Sub)
+                Show()
         Catch ex As Exception : Throw
         End Try
     End Sub
@@ -534,9 +534,10 @@ Partial Public Class Main
     ''' バルーンチップ　スケジュール
     ''' </summary>
     ''' <param name="item">通知発信元のスケジュールアイテム</param>
-    Private Sub BlowUpScheduleBalloon(item As LibraryCR.ScheduleItem)
+    Private Sub BlowUpScheduleBalloon(item As LibraryCR.ScheduleItem, text As String, title As String)
         Try
-            ' Same argument keys as PushScheduleToast, passed to the dialog instead of a toast.
+            ' Same argument keys as PushScheduleToast, carried on the balloon's Tag; a click on the
+            ' balloon passes them to the dialog.
             Dim args As New ToastArguments
             With args
                 .Add(TOAST_ARGUMENT_KEY_TYPE, ToastTag.Schedule.ToString)
@@ -547,9 +548,21 @@ Partial Public Class Main
                 .Add("EndTime", item.EndTime.ToString)
                 .Add("Note", item.Note)
             End With
-            Call OpenNotifyDialog(args)
+            nicNotify.Tag = args
+            nicNotify.ShowBalloonTip(10000, title, text, ToolTipIcon.Info)
         Catch ex As Exception : Throw
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' スケジュール通知: a toast where the notification center is available, else a balloon tip
+    ''' </summary>
+    Private Sub ShowBubbleInfo(text As String, title As String, item As LibraryCR.ScheduleItem)
+        If AvailableToast Then
+            PushScheduleToast(item)
+        Else
+            BlowUpScheduleBalloon(item, text, title)
+        End If
     End Sub
 
 End Class

@@ -71,9 +71,9 @@ Partial Public Class Main
                     ' the same toast again replaces its dialog instead of adding another. ToList
                     ' takes a copy because closing fires the FormClosed handler, which removes
                     ' items from ScheduleDialogs while they are being looped over.
-                    ScheduleDialogs.Where(Function(c) c.objSchedule.ID.Equals(n.ID) AndAlso
-                                                       c.objSchedule.StartTime.Equals(n.StartTime) AndAlso
-                                                       c.objSchedule.Note.Equals(n.Note)).ToList().ForEach(Sub(dlg)
+                    ScheduleDialogs.Where(Function(c) c.ScheduleSID.Equals(n.SID) AndAlso
+                                                       c.StartTime.Equals(n.StartTime) AndAlso
+                                                       c.Note.Equals(n.Note)).ToList().ForEach(Sub(dlg)
                                                                                                                If Me.InvokeRequired Then
                                                                                                                    Me.Invoke(Sub()
                                                                                                                                  dlg.Close()
@@ -109,7 +109,7 @@ Partial Public Class Main
                     End If
             End Select
         Catch ex As Exception
-            Gs_Cmn.WriteLog(ex, LogType.ERR)
+            Gs_Cmn.WriteLog(ex, LogType.Error)
         End Try
     End Sub
 
@@ -386,7 +386,7 @@ Partial Public Class Main
             End Select
 
         Catch ex As Exception
-            Gs_Cmn.WriteLog(ex, LogType.ERR)
+            Gs_Cmn.WriteLog(ex, LogType.Error)
         End Try
 
     End Sub

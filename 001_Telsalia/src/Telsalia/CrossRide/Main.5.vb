@@ -287,6 +287,9 @@ Partial Public Class Main
         Dim crsEx As CrossRideException
         Dim ex2 As Exception
         Try
+            ' The window's state changes only after Load has returned (changing ShowInTaskbar or
+            ' Visible inside Load hangs Mono's X11 driver).
+            Await Task.Yield()
             SwitchActiveStatus(False)
             InitForm()
 

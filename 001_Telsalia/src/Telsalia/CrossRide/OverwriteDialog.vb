@@ -43,7 +43,7 @@ Public Class OverwriteDialog
     ''' 上書き選択した結果
     ''' （スキップを選択した場合は「0:-」）
     ''' </summary>
-    Public ReadOnly Property Result As UploadCommand = UploadCommand.NOCOMMAND
+    Public ReadOnly Property Result As UploadCommand = UploadCommand.None
     Public ReadOnly Property OverwriteSID As String = String.Empty
 #End Region
 
@@ -70,7 +70,7 @@ Public Class OverwriteDialog
         If info.IsFile Then newItem.FileSize = info.Size
         AddHandler newItem.FileClicked,
             Sub(sender As Object, e As FileItemClickedEventArgs)
-                Me._Result = UploadCommand.ADDNEW
+                Me._Result = UploadCommand.NewRegist
                 Me._OverwriteSID = e.SID
                 DialogResult = DialogResult.OK
                 Close()
@@ -112,15 +112,15 @@ Public Class OverwriteDialog
 
 #Region "関数"
     Private Sub BtnSkip_Click(sender As Object, e As EventArgs) Handles btnSkip.Click
-        ' Skip also leaves NOCOMMAND; only DialogResult Ignore separates it from cancel.
-        Me._Result = UploadCommand.NOCOMMAND
+        ' Skip also leaves None; only DialogResult Ignore separates it from cancel.
+        Me._Result = UploadCommand.None
         DialogResult = DialogResult.Ignore
 
         Close()
     End Sub
 
     Private Sub BtnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        ' Result stays NOCOMMAND and DialogResult stays Cancel.
+        ' Result stays None and DialogResult stays Cancel.
         Close()
     End Sub
 #End Region

@@ -78,6 +78,14 @@ Public Class SCHF0002
     m_objMousePoint = Nothing
   End Sub
 
+  '	機能：マウス押下時、つかんだ位置を記憶
+  '—————————————————————————————————————
+  Private Sub SCHF0002_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    If e.Button.Equals(MouseButtons.Left) Then
+      m_objMousePoint = New Point(e.X, e.Y)
+    End If
+  End Sub
+
   '	機能：マウス移動時、マウスポインタに追従実行
   '—————————————————————————————————————
   Private Sub SCHF0002_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _

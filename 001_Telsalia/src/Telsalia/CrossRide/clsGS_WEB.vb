@@ -834,7 +834,7 @@ Public Class clsGS_WEB
         ' throwing.
         If Not String.IsNullOrWhiteSpace(strErrCd) Then
             'トークン異常発生
-            Throw New GSApiTokenException(strErrCd, cliErrMsg.ToString.Trim(), p_strHtml)
+            Throw New GSApiTokenException(cliErrMsg.ToString.Trim(), p_strHtml, strErrCd)
         ElseIf (cliErrMsg.Length > 0) Then
             '通常トークン異常発生
             If (cliErrMsg.ToString.Contains("予測不能な例外")) Then

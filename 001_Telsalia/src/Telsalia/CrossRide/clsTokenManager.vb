@@ -45,7 +45,7 @@ Public Class clsTokenManager
     ''' Default property, so manager(True) returns this instance's sub client and manager(False) the
     ''' shared main client.
     ''' </summary>
-    Default Public ReadOnly Property GsWeb(ByVal isSub As Boolean) As clsGS_WEB
+    Default Public ReadOnly Property Item(ByVal isSub As Boolean) As clsGS_WEB
         Get
             Select Case isSub
                 Case True
@@ -67,10 +67,10 @@ Public Class clsTokenManager
 
     Public Property GSessionURL(ByVal isSub As Boolean) As String
         Get
-            Return Me.GsWeb(isSub).GSessionUrl
+            Return Me.Item(isSub).GSessionUrl
         End Get
         Set(value As String)
-            Me.GsWeb(isSub).GSessionUrl = value
+            Me.Item(isSub).GSessionUrl = value
         End Set
     End Property
 
@@ -85,10 +85,10 @@ Public Class clsTokenManager
 
     Public Property ProxyAddress(ByVal isSub As Boolean) As String
         Get
-            Return Me.GsWeb(isSub).ProxyAddress
+            Return Me.Item(isSub).ProxyAddress
         End Get
         Set(value As String)
-            Me.GsWeb(isSub).ProxyAddress = value
+            Me.Item(isSub).ProxyAddress = value
         End Set
     End Property
 
@@ -202,7 +202,7 @@ Public Class clsTokenManager
 
             ' Asks with user ID and password rather than the token, so it still works when the
             ' token is the thing that failed.
-            recv = GsWeb(isSub).GetHttpWebResponse(GsWeb(isSub).GetUrl("api/cmn/otpcheck.do?"), IDUSR(isSub), PSWRD(isSub), String.Format("GSCrossRide v{0}", CR_Version), Encoding.ASCII.GetBytes(param.ToString))
+            recv = Item(isSub).GetHttpWebResponse(Item(isSub).GetUrl("api/cmn/otpcheck.do?"), IDUSR(isSub), PSWRD(isSub), String.Format("GSCrossRide v{0}", CR_Version), Encoding.ASCII.GetBytes(param.ToString))
 
             xd.LoadXml(recv)
             ' Index 1 assumes the reply has an XML declaration, so the root element is the second
@@ -271,7 +271,7 @@ Public Class clsTokenManager
                 If Not String.IsNullOrWhiteSpace(logContent) Then
                     clsCOMMON.WriteLog(logContent, clsCOMMON.Log_Type.Output_Debug)
                 End If
-                strRes = GsWeb(isSub).Download(url, timeout, TOKEN(isSub), userAgent, postData)
+                strRes = Item(isSub).Download(url, timeout, TOKEN(isSub), userAgent, postData)
                 Return strRes
             Catch ex As GSApiTokenException
                 Select Case ex.Ecode
@@ -305,7 +305,7 @@ Public Class clsTokenManager
             If Not LF_GetAuthenticationToken(isSub, True) Then
                 ' An empty Ecode never matches the two token codes, so a caller that retries on
                 ' those codes does not loop on this failure.
-                Throw New GSApiTokenException(String.Empty, "ワンタイムパスワードの認証に失敗しました。")
+                Throw New GSApiTokenException("ワンタイムパスワードの認証に失敗しました。", String.Empty)
             End If
 
             ' The log entry is written again so the retried request shows up in the log.
@@ -315,7 +315,7 @@ Public Class clsTokenManager
 
             ' There is exactly one retry with the new token. A second token error propagates
             ' as-is.
-            strRes = GsWeb(isSub).Download(url, timeout, TOKEN(isSub), userAgent, postData)
+            strRes = Item(isSub).Download(url, timeout, TOKEN(isSub), userAgent, postData)
 
             Return strRes
 
@@ -369,7 +369,7 @@ Public Class clsTokenManager
                     clsCOMMON.WriteLog(logContent, clsCOMMON.Log_Type.Output_Debug)
                 End If
 
-                strRes = GsWeb(isSub).Upload(url, timeout, TOKEN(isSub), userAgent, postData)
+                strRes = Item(isSub).Upload(url, timeout, TOKEN(isSub), userAgent, postData)
                 Return strRes
 
             Catch ex As GSApiTokenException
@@ -398,14 +398,14 @@ Public Class clsTokenManager
             End If
 
             If Not LF_GetAuthenticationToken(isSub, True) Then
-                Throw New GSApiTokenException(String.Empty, "ワンタイムパスワードの認証に失敗しました。")
+                Throw New GSApiTokenException("ワンタイムパスワードの認証に失敗しました。", String.Empty)
             End If
 
             If Not String.IsNullOrWhiteSpace(logContent) Then
                 clsCOMMON.WriteLog(logContent, clsCOMMON.Log_Type.Output_Debug)
             End If
 
-            strRes = GsWeb(isSub).Upload(url, timeout, TOKEN(isSub), userAgent, postData)
+            strRes = Item(isSub).Upload(url, timeout, TOKEN(isSub), userAgent, postData)
             Return strRes
 
         Catch ex As Exception
@@ -458,7 +458,7 @@ Public Class clsTokenManager
                     clsCOMMON.WriteLog(logContent, clsCOMMON.Log_Type.Output_Debug)
                 End If
 
-                strRes = GsWeb(isSub).GetHttpWebResponse(url, timeout, TOKEN(isSub), userAgent, postData)
+                strRes = Item(isSub).GetHttpWebResponse(url, timeout, TOKEN(isSub), userAgent, postData)
 
                 Return strRes
             Catch ex As GSApiTokenException
@@ -483,14 +483,14 @@ Public Class clsTokenManager
             End If
 
             If Not LF_GetAuthenticationToken(isSub, True) Then
-                Throw New GSApiTokenException(String.Empty, "ワンタイムパスワードの認証に失敗しました。")
+                Throw New GSApiTokenException("ワンタイムパスワードの認証に失敗しました。", String.Empty)
             End If
 
             If Not String.IsNullOrWhiteSpace(logContent) Then
                 clsCOMMON.WriteLog(logContent, clsCOMMON.Log_Type.Output_Debug)
             End If
 
-            strRes = GsWeb(isSub).GetHttpWebResponse(url, timeout, TOKEN(isSub), userAgent, postData)
+            strRes = Item(isSub).GetHttpWebResponse(url, timeout, TOKEN(isSub), userAgent, postData)
 
             Return strRes
 
@@ -516,27 +516,27 @@ Public Class clsTokenManager
 
             If IsUpdateXML AndAlso File.Exists(SettingXMLPath) Then
 
-                Using ds As New dstCMNF0001()
+                Using ds As New Config()
 
-                    ds.DT_MAIN.ReadXml(SettingXMLPath)
+                    ds.ReadXml(SettingXMLPath)
 
-                    If ds.DT_MAIN.Rows.Count <= 0 Then
+                    If ds.Main.Rows.Count <= 0 Then
                         ' Exit Try leaves the Using block, so ds is still disposed.
                         Exit Try
                     End If
 
                     ' A file saved for a different user is ignored, so its token is never applied
                     ' to this account.
-                    If Not Object.Equals(ds.DT_MAIN(0).DMA_IDUSR, IDUSR) Then
+                    If Not Object.Equals(ds.Main(0).DMA_IDUSR, IDUSR) Then
                         Exit Try
                     End If
 
                     ' The token is unchanged, so False tells the caller nothing new was loaded.
-                    If Object.Equals(ds.DT_MAIN(0).DMA_TOKEN, TOKEN) Then
+                    If Object.Equals(ds.Main(0).DMA_TOKEN, TOKEN) Then
                         Exit Try
                     End If
 
-                    TOKEN = ds.DT_MAIN(0).DMA_TOKEN
+                    TOKEN = ds.Main(0).DMA_TOKEN
 
                 End Using
 
@@ -567,25 +567,25 @@ Public Class clsTokenManager
 
             If IsUpdateXML AndAlso File.Exists(SettingXMLPath) Then
 
-                Using ds As New dstCMNF0001()
+                Using ds As New Config()
 
-                    ds.DT_MAIN.ReadXml(SettingXMLPath)
+                    ds.ReadXml(SettingXMLPath)
 
-                    If ds.DT_MAIN.Rows.Count <= 0 Then
+                    If ds.Main.Rows.Count <= 0 Then
                         bRes = True
                         Exit Try
                     End If
 
-                    If Not Object.Equals(ds.DT_MAIN(0).DMA_IDUSR, IDUSR) Then
+                    If Not Object.Equals(ds.Main(0).DMA_IDUSR, IDUSR) Then
                         bRes = True
                         Exit Try
                     End If
 
                     ' Only the token column changes. The other columns are written back as they
                     ' were read.
-                    ds.DT_MAIN(0).DMA_TOKEN = TOKEN
+                    ds.Main(0).DMA_TOKEN = TOKEN
 
-                    ds.DT_MAIN.WriteXml(SettingXMLPath)
+                    ds.WriteXml(SettingXMLPath)
                 End Using
 
             End If
@@ -618,7 +618,7 @@ Public Class clsTokenManager
 
             ' Signs in with the stored user ID and password, an empty body and AUTH_TIMEOUT
             ' (180000 ms, 3 minutes), which allows for a slow sign-in.
-            strRes = GsWeb(isSub).GetHttpWebResponse(GsWeb(isSub).GetUrl("api/cmn/login.do?"), AUTH_TIMEOUT, IDUSR(isSub), PSWRD(isSub), String.Format("GSCrossRide v{0}", CR_Version), New Byte() {})
+            strRes = Item(isSub).GetHttpWebResponse(Item(isSub).GetUrl("api/cmn/login.do?"), AUTH_TIMEOUT, IDUSR(isSub), PSWRD(isSub), String.Format("GSCrossRide v{0}", CR_Version), New Byte() {})
 
             Using ds As DataSet = New DataSet()
                 Using sr = New System.IO.StringReader(strRes)

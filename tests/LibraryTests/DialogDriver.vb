@@ -1,0 +1,47 @@
+''' <summary>
+''' Answers the modal dialogs a call opens on this thread: each step waits for a visible form of its
+''' kind and acts on it, in order. Create it before the call that shows the dialogs.
+''' </summary>
+Friend Class DialogDriver
+    Implements IDisposable
+
+    Private ReadOnly Steps As New Queue(Of KeyValuePair(Of Type, Action(Of Form)))
+    Private WithEvents Ticker As New Timer With {.Interval = 100}
+    ''' <summary>The kinds of form each step acted on, in order.</summary>
+    Public ReadOnly Property Seen As New List(Of Type)
+    ''' <summary>Past this, open dialogs are closed so that a test fails instead of waiting forever.</summary>
+    Private ReadOnly Deadline As Date = Date.Now.AddSeconds(30)
+
+    Public Sub New(ParamArray steps As KeyValuePair(Of Type, Action(Of Form))())
+        Array.ForEach(steps, AddressOf Me.Steps.Enqueue)
+        Ticker.Start()
+    End Sub
+
+    ''' <summary>A step for a form of type T.</summary>
+    Public Shared Function [On](Of T As Form)(act As Action(Of T)) As KeyValuePair(Of Type, Action(Of Form))
+        Return New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) act(DirectCast(f, T)))
+    End Function
+
+    Public Shared Sub SetText(f As Form, name As String, text As String)
+        f.Controls.Find(name, True).Single().Text = text
+    End Sub
+
+    Public Shared Sub Click(f As Form, name As String)
+        DirectCast(f.Controls.Find(name, True).Single(), IButtonControl).PerformClick()
+    End Sub
+
+    Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
+        If Steps.Count = 0 Then Ticker.Stop() : Return
+        Dim top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible)
+        If Date.Now > Deadline Then top?.Close() : Return
+        If top Is Nothing OrElse Not Steps.Peek().Key.IsInstanceOfType(top) Then Return
+        ' Taken off first: a dialog the step opens runs its own loop, where the next ticks answer it.
+        Dim act = Steps.Dequeue().Value
+        Seen.Add(top.GetType)
+        act(top)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ticker.Dispose()
+    End Sub
+End Class
