@@ -4,14 +4,16 @@ set -uo pipefail
 cd "$(dirname "$0")/.."
 dotnet build CrossRide.slnx -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
 [ -f stubs/seed-registry.sh ] && bash stubs/seed-registry.sh
-display=:$(( 90 + RANDOM % 9 ))
+n=90
+while [ -e /tmp/.X11-unix/X$n ] || [ -e /tmp/.X$n-lock ]; do n=$((n + 1)); done
+display=:$n
 Xvfb "$display" -screen 0 1280x1024x24 >/dev/null 2>&1 &
 xvfb=$!
 trap 'kill $xvfb 2>/dev/null' EXIT
-sleep 1
+for _ in $(seq 50); do [ -e /tmp/.X11-unix/X$n ] && break; sleep 0.2; done
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 dlls=$(grep -o 'tests/[A-Za-z]*/[A-Za-z]*\.vbproj' CrossRide.slnx | sed -E 's|tests/([A-Za-z]*)/.*|tests/\1/bin/Debug/net48/\1.dll|')
-DISPLAY=$display MONO_IOMAP=all timeout 1800 mono "$runner" $dlls -parallel none -noappdomain -xml TestResults.xml
+DISPLAY=$display MONO_IOMAP=all timeout 1800 mono "$runner" $dlls -parallel none -xml TestResults.xml
 rc=$?
 read -r passed failed < <(python3 - <<'PY'
 import xml.etree.ElementTree as E
