@@ -88,6 +88,8 @@ Public Class MainWindow
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' The tray icon goes first: left to its finalizer, it outlives the display and stalls the run.
+        Ctl(Of NotifyIcon)("nicNotify")?.Dispose()
         Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot Window).ToList.ForEach(Sub(f) f.Close())
         Window.Dispose()
         IO.File.Delete(DataXml)

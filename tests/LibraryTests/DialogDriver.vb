@@ -35,10 +35,10 @@ Friend Class DialogDriver
         Dim top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible)
         If Date.Now > Deadline Then top?.Close() : Return
         If top Is Nothing OrElse Not Steps.Peek().Key.IsInstanceOfType(top) Then Return
-        ' Taken off first: a dialog the step opens runs its own loop, where the next ticks answer it.
         Dim act = Steps.Dequeue().Value
         Seen.Add(top.GetType)
-        act(top)
+        ' Run after this tick: a dialog the step opens runs its own loop, where the next ticks answer it.
+        top.BeginInvoke(act, top)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -120,9 +120,9 @@ Public Class TokenManagerTests
         Dim action = Regex.Match(html, "action=""([^""]+)""").Groups(1).Value
         Dim fields = Regex.Matches(html, "name=""(\w+)"" value=""([^""]*)""").Cast(Of Match).
             Select(Function(m) m.Groups(1).Value & "=" & Uri.EscapeDataString(m.Groups(2).Value))
-        Using client As New WebClient
+        Using client As New WebClient With {.Encoding = Text.Encoding.UTF8}
             client.Headers(HttpRequestHeader.ContentType) = "application/x-www-form-urlencoded"
-            Dim answer = client.UploadString(action, String.Join("&", fields))
+            Dim answer = WebUtility.HtmlDecode(client.UploadString(action, String.Join("&", fields)))
             Assert.Contains("山田 太郎", answer)
             Assert.Contains(Gs_Web.URL_SCHEDULE, answer)
         End Using

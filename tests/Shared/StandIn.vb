@@ -29,7 +29,7 @@ Public Class StandIn
     End Function
 
     Private Shared Function FindStubs() As String
-        Dim d = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Dim d = New DirectoryInfo(Path.GetDirectoryName(New Uri(GetType(StandIn).Assembly.CodeBase).LocalPath))
         Do Until File.Exists(Path.Combine(d.FullName, "stubs", "seed.xml"))
             d = d.Parent
         Loop

@@ -23,8 +23,14 @@ Public Class LicenseErrorDialog
     Private Sub LlbURL_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles llbURL.LinkClicked
 
         Try
-            ' If LinkData was never set, ToString throws; that is caught and logged.
-            Process.Start(e.Link.LinkData.ToString)
+            ' If LinkData was never set, ToString throws; that is caught and logged. Like the
+            ' version dialog's link, it opens in the browser chosen in the main window's settings.
+            Dim browser As String = If(TryCast(Owner, Main)?.GetBrowserPath(), String.Empty)
+            If String.IsNullOrEmpty(browser) Then
+                Process.Start(e.Link.LinkData.ToString)
+            Else
+                Process.Start(browser, """" & e.Link.LinkData.ToString & """")
+            End If
 
 
         Catch ex As Exception

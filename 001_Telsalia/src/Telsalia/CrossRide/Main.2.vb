@@ -241,7 +241,8 @@ Namespace Telsalia.CrossRide
 
         Private Sub BtnVersion_Click(sender As Object, e As System.EventArgs) Handles btnVersion.Click
             Try
-                Using dlgDate As New VERINFO(TokenManager.VersionString)
+                ' The dialog's link opens in the browser chosen in the settings.
+                Using dlgDate As New VERINFO(TokenManager.VersionString) With {.BaseBrowser = GetBrowserPath()}
                     dlgDate.ShowDialog(Me)
                 End Using
             Catch ex As Exception

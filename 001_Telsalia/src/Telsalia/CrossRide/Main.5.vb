@@ -143,8 +143,8 @@ Partial Public Class Main
             If (WebMailAccounts Is Nothing) Then Exit Sub
 
             ' Each list gets its own view over the same source, so the two filters do not
-            ' interfere.
-            dv = AccListSource.AsDataView()
+            ' interfere. (New DataView: Mono's AsDataView throws PlatformNotSupportedException.)
+            dv = New DataView(AccListSource)
             dv.RowFilter = "NoticeFlg = 0"
             lbxNotice.DisplayMember = "WacName"
             lbxNotice.ValueMember = "WacSid"
@@ -154,7 +154,7 @@ Partial Public Class Main
 
             btnUnNotice.Enabled = (lbxNotice.Items.Count > 0)
 
-            dv2 = AccListSource.AsDataView()
+            dv2 = New DataView(AccListSource)
             dv2.RowFilter = "NoticeFlg = 1"
             lbxUnNotice.DisplayMember = "WacName"
             lbxUnNotice.ValueMember = "WacSid"

@@ -223,23 +223,27 @@ Partial Public Class Main
             End If
 
             If mode.HasFlag(GetDataMode.Schedule) Then
-                ScheduleList.Clear()
+                ' The list is replaced only once the reply is in, so a reminder tick meanwhile still
+                ' sees the entries.
+                Dim items As New List(Of ScheduleItem)
                 If UsablePlugins.ContainsKey("schedule") Then
                     Using ds As DataSet = ConvertToDataSet(Await RequestGsData("api/schedule/search.do?", "GetSchedule", "GSスケジュール情報取得", $"usid={TokenManager.UserSID(isSub)}", isSub))
                         If ds.Tables.Contains("Result") Then
                             ' Only timed entries (TimeKbn 0) have a start to remind of; UserKbn other than
                             ' 0 marks a group entry.
                             For Each rw As DataRow In ds.Tables("Result").Select("TimeKbn = '0'")
-                                ScheduleList.Add(New ScheduleItem(Convert.ToInt32(rw.Field(Of String)("Schsid")),
-                                                                  Not rw.Field(Of String)("UserKbn").Equals("0"),
-                                                                  rw.Field(Of String)("StartDateTime"),
-                                                                  rw.Field(Of String)("EndDateTime"),
-                                                                  rw.Field(Of String)("Title"),
-                                                                  rw.Field(Of String)("Naiyo")))
+                                items.Add(New ScheduleItem(Convert.ToInt32(rw.Field(Of String)("Schsid")),
+                                                           Not rw.Field(Of String)("UserKbn").Equals("0"),
+                                                           rw.Field(Of String)("StartDateTime"),
+                                                           rw.Field(Of String)("EndDateTime"),
+                                                           rw.Field(Of String)("Title"),
+                                                           rw.Field(Of String)("Naiyo")))
                             Next
                         End If
                     End Using
                 End If
+                ScheduleList.Clear()
+                ScheduleList.AddRange(items)
             End If
 
             If mode.HasFlag(GetDataMode.AccList) AndAlso UsablePlugins.ContainsKey("webmail") Then

@@ -27,7 +27,7 @@ Public Class ReminderDialog
             AddLink($"{Pages(kvp.Key)(0)}：{kvp.Value}件", Pages(kvp.Key)(1))
         Next
         If accounts IsNot Nothing Then
-            For Each rw As DataRow In accounts.Select("NoticeFlg = 1 AND CountM > 0")
+            For Each rw As DataRow In accounts.Select("NoticeFlg = 0 AND CountM > 0")
                 AddLink($"{Pages("webmail")(0)} {rw("WacName")}：{rw("CountM")}件", $"{Pages("webmail")(1)}?wmlViewAccount={rw("WacSid")}")
             Next
         End If
