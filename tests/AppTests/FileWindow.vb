@@ -15,6 +15,8 @@ Public Class FileWindow
     Public ReadOnly Property Window As FileManager
     Private ReadOnly Steps As New Queue(Of KeyValuePair(Of Type, Action(Of Form)))
     Private WithEvents Ticker As New Windows.Forms.Timer With {.Interval = 50}
+    Private Busy As Boolean
+    Private ReadOnly Deadline As Date = Date.Now.AddSeconds(60)
 
     Public Sub New(Optional fgdsd As Integer = 0, Optional fgupd As Integer = 0, Optional lockOn As Boolean = True)
         ' Awaits inside the forms come back through the window messages that Pump runs.
@@ -100,10 +102,18 @@ Public Class FileWindow
         Return [Get](Of Boolean)(Window, "IsUserEvent") AndAlso Ctl(Of Control)("tlpBase").Enabled
     End Function
 
-    ''' <summary>Runs a user step and the window messages until the command it starts has ended.</summary>
+    ''' <summary>
+    ''' Runs a user step and the window messages until the command it starts has ended: the form
+    ''' unlocked, no dialog open or awaited, for a while (some commands await before they lock).
+    ''' </summary>
     Public Sub Run(stepAction As Action)
         stepAction()
-        Assert.True(StandIn.Pump(Function() Idle() AndAlso Steps.Count = 0 AndAlso Not OpenDialogs.Any), "the step did not end")
+        Dim quietSince = Date.MaxValue
+        Assert.True(StandIn.Pump(Function()
+                                     If Not Idle() OrElse Steps.Count > 0 OrElse OpenDialogs.Any Then quietSince = Date.MaxValue : Return False
+                                     If quietSince = Date.MaxValue Then quietSince = Date.Now
+                                     Return Date.Now - quietSince > TimeSpan.FromMilliseconds(400)
+                                 End Function), "the step did not end")
     End Sub
 
     ''' <summary>Selects a folder of the tree as a user does (the listing follows).</summary>
@@ -146,11 +156,19 @@ Public Class FileWindow
     End Sub
 
     Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
-        If Steps.Count = 0 Then Ticker.Stop() : Return
+        If Steps.Count = 0 OrElse Busy Then Ticker.Enabled = Steps.Count > 0 : Return
         Dim top = OpenDialogs.LastOrDefault
+        ' Past the deadline the dialogs are closed, so that a test fails instead of waiting forever.
+        If Date.Now > Deadline Then top?.Close() : Return
         If top Is Nothing OrElse Not Steps.Peek.Key.IsInstanceOfType(top) Then Return
-        ' Taken off first: a dialog the step opens runs its own loop, where the next ticks answer it.
-        Steps.Dequeue().Value()(top)
+        ' Run after this tick has returned (Mono runs no tick inside another): a dialog the step
+        ' opens runs its own loop, where the next ticks answer it.
+        Dim act = Steps.Dequeue().Value
+        Busy = True
+        top.BeginInvoke(Sub()
+                            Busy = False
+                            act(top)
+                        End Sub)
     End Sub
 #End Region
 

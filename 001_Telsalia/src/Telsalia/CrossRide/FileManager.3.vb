@@ -352,13 +352,13 @@ Namespace Telsalia.CrossRide
         ''' <param name="files">対応（ないもの）</param>
         Private Sub RemoveInnerItems(ByVal sid As String, ByVal files As List(Of ListViewItemEx))
             Try
-                ' Drops directory entries whose parent entry in SaveDirs has Name equal to sid.
-                files.RemoveAll(Function(i) i.IsDirectory AndAlso SaveDirs.Where(Function(kvp) kvp.Key.Equals(i.ParentSID)).Select(Function(kvp) kvp.Value.Name).Contains(sid))
-                ' The matches are copied with ToList before recursing, because the recursive calls
-                ' remove entries from SaveDirs and would otherwise change it while it is still
+                ' Drops file entries whose parent entry in SaveDirs has Name equal to sid.
+                files.RemoveAll(Function(i) i.IsFile AndAlso SaveDirs.Where(Function(kvp) kvp.Key.Equals(i.ParentSID)).Select(Function(kvp) kvp.Value.Name).Contains(sid))
+                ' The subfolders are copied with ToList before recursing, because the recursive
+                ' calls remove entries from SaveDirs and would otherwise change it while it is still
                 ' being enumerated.
                 SaveDirs.
-                    Where(Function(kvp) kvp.Key.Equals(sid)).
+                    Where(Function(kvp) kvp.Value.ParentSID.Equals(sid)).
                     Select(Function(kvp) kvp.Value.Name).ToList.ForEach(Sub(i) RemoveInnerItems(i, files))
 
                 SaveDirs.Remove(sid)

@@ -137,8 +137,7 @@ Partial Class RemoveFileDialog
         'RemoveFileDialog
         '
         Me.AcceptButton = Me.btnYes
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 18.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.White
         Me.CancelButton = Me.btnNo
         Me.ClientSize = New System.Drawing.Size(434, 321)
