@@ -111,7 +111,7 @@ Public Class DownloaderTests
 
     <Fact>
     Public Sub DownloadSavesTheServedFile()
-        Dim port = FreePort()
+        Dim port = StandIn.FreePort()
         Using listener As New HttpListener
             listener.Prefixes.Add($"http://127.0.0.1:{port}/")
             listener.Start()
@@ -133,7 +133,7 @@ Public Class DownloaderTests
     <Fact>
     Public Sub DownloadFromUnreachableServerThrowsDownloaderException()
         Using dl As New Downloader
-            Dim task = CType(CallPrivate(dl, "FileDownload", $"http://127.0.0.1:{FreePort()}/f", "UA", Path.Combine(Dir, "x")), Task(Of Boolean))
+            Dim task = CType(CallPrivate(dl, "FileDownload", $"http://127.0.0.1:{StandIn.FreePort()}/f", "UA", Path.Combine(Dir, "x")), Task(Of Boolean))
             Dim ex = Assert.Throws(Of AggregateException)(Sub() task.Wait())
             Assert.IsType(Of DownloaderException)(ex.InnerException)
         End Using
@@ -150,11 +150,4 @@ Public Class DownloaderTests
             Assert.True(cfg.Main.First.IsDMA_BROWSNull)
         End Using
     End Sub
-
-    Friend Shared Function FreePort() As Integer
-        Dim l As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        FreePort = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-    End Function
 End Class
