@@ -207,6 +207,15 @@ Public Class Gs_Cmn
 
 #Region " File & Directory "
     ''' <summary>
+    ''' 関連付けられたプログラムでファイル・フォルダ・アドレスを開く起動情報。Mono はシェル経由で
+    ''' 開かないため、Windows 以外ではデスクトップの xdg-open に渡す。
+    ''' </summary>
+    Public Shared Function ShellStartInfo(target As String) As ProcessStartInfo
+        If Environment.OSVersion.Platform = PlatformID.Unix Then Return New ProcessStartInfo("xdg-open", """" & target & """")
+        Return New ProcessStartInfo(target)
+    End Function
+
+    ''' <summary>
     ''' 文字列からファイル名に利用できない文字を除外する
     ''' </summary>
     ''' <param name="name"></param>

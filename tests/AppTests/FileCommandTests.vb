@@ -217,11 +217,14 @@ Public Class FileCommandTests
             w.Open("共有キャビネット/資料")
             w.Select("readme.txt")
             Dim seen As New List(Of String)
-            ' No program opens files here (Mono): the window says so and still watches the copy.
-            w.AnswerMessage("OK", seen)
+            ' The desktop's opener is the stand-in in stubs/, which records the file it was given.
+            Dim run = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "gs-run", Guid.NewGuid.ToString("N"))).FullName
+            Environment.SetEnvironmentVariable("GS_STUB_RUN", run)
             w.Run(Sub() w.Ctl(Of Button)("btnOpen").PerformClick())
             Dim watched = FileWindow.Get(Of List(Of WatcherListInfo))(w.Window, "WatchList").Single
             Assert.Equal("readme.txt", Path.GetFileName(watched.FilePath))
+            Assert.True(StandIn.Pump(Function() File.Exists(Path.Combine(run, "opened.log"))))
+            Assert.Equal(watched.FilePath, File.ReadAllText(Path.Combine(run, "opened.log")).Trim)
             Assert.Equal(File.ReadAllText(watched.FilePath), Text(w.Item("共有キャビネット/資料/readme.txt")))
 
             ' Saving the same content uploads nothing.
@@ -238,13 +241,13 @@ Public Class FileCommandTests
 
             File.WriteAllText(watched.FilePath, "edited twice")
             Assert.True(StandIn.Pump(Function() Text(w.Item("共有キャビネット/資料/readme.txt")) = "edited twice"))
-            Assert.Equal(2, seen.Count)
+            Assert.Single(seen)
 
             ' Another user's lock refuses the update, with the server's message.
             w.Item("共有キャビネット/資料/readme.txt").LockUsid = 102
             w.AnswerMessage("OK", seen)
             File.WriteAllText(watched.FilePath, "edited thrice")
-            Assert.True(StandIn.Pump(Function() seen.Count = 3 AndAlso w.Idle()))
+            Assert.True(StandIn.Pump(Function() seen.Count = 2 AndAlso w.Idle()))
             Assert.StartsWith("The file is locked by another user.", seen.Last)
             Assert.Equal("edited twice", Text(w.Item("共有キャビネット/資料/readme.txt")))
         End Using

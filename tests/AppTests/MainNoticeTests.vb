@@ -24,7 +24,7 @@ Public Class MainNoticeTests
         ' Hiding the tray icon closes its balloon while the display is still there.
         App.Ctl(Of NotifyIcon)("nicNotify").Visible = False
         App.Dispose()
-        If IO.File.Exists(BrowserLog) Then IO.Directory.Delete(IO.Path.GetDirectoryName(BrowserLog), True)
+        If IO.Directory.Exists(IO.Path.GetDirectoryName(BrowserLog)) Then IO.Directory.Delete(IO.Path.GetDirectoryName(BrowserLog), True)
     End Sub
 
 #Region "Steps"
@@ -205,7 +205,7 @@ Public Class MainNoticeTests
     End Sub
 
     <Fact>
-    Public Sub ScreenSaverButtonAndTrayItemLeaveTheWindowWorking()
+    Public Sub LogButtonOpensTheFolderAndScreenSaverCallsLeaveTheWindowWorking()
         Licensed()
         ' PostMessage is Windows' own: here the call fails, is logged, and nothing else happens.
         App.Click("btnScreenSaver")
@@ -213,6 +213,12 @@ Public Class MainNoticeTests
         App.Ctl(Of ToolStripMenuItem)("tsmAccessGs_CMN").PerformClick()
         Assert.Single(Opened(1))
         Assert.Equal({App.Window}, Application.OpenForms.Cast(Of Form))
+
+        ' The folder goes to the desktop's opener (the stand-in in stubs/).
+        App.Click("btnLog")
+        Dim openedLog = IO.Path.Combine(IO.Path.GetDirectoryName(BrowserLog), "opened.log")
+        Assert.True(StandIn.Pump(Function() IO.File.Exists(openedLog)))
+        Assert.Equal(Gs_Cmn.DirSystemLog, IO.File.ReadAllText(openedLog).Trim)
     End Sub
 
     <Fact>

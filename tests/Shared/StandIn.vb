@@ -19,6 +19,9 @@ Public Class StandIn
         Server = New GsServer.StubServer(port, "gs", Path.Combine(StubsDir, "seed.xml"), OtpDir)
         Server.Start()
         Address = $"127.0.0.1:{port}/gs"
+        ' The other stand-ins in stubs/ (the desktop's opener) are found first on PATH.
+        Dim search = Environment.GetEnvironmentVariable("PATH")
+        If Not search.StartsWith(StubsDir) Then Environment.SetEnvironmentVariable("PATH", StubsDir & IO.Path.PathSeparator & search)
     End Sub
 
     Public Shared Function FreePort() As Integer

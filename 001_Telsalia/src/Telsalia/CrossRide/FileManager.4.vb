@@ -122,7 +122,7 @@ Partial Public Class FileManager
                 .SynchronizingObject = Me
             }
             With pr
-                .StartInfo.FileName = path
+                .StartInfo = Gs_Cmn.ShellStartInfo(path)
                 .Start()
             End With
             Return True

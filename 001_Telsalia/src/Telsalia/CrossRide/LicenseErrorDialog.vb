@@ -27,7 +27,7 @@ Public Class LicenseErrorDialog
             ' version dialog's link, it opens in the browser chosen in the main window's settings.
             Dim browser As String = If(TryCast(Owner, Main)?.GetBrowserPath(), String.Empty)
             If String.IsNullOrEmpty(browser) Then
-                Process.Start(e.Link.LinkData.ToString)
+                Process.Start(Gs_Cmn.ShellStartInfo(e.Link.LinkData.ToString))
             Else
                 Process.Start(browser, """" & e.Link.LinkData.ToString & """")
             End If

@@ -252,7 +252,7 @@ Namespace Telsalia.CrossRide
 
         Private Sub BtnLog_Click(sender As Object, e As System.EventArgs) Handles btnLog.Click
             Try
-                If My.Computer.FileSystem.DirectoryExists(Gs_Cmn.DirSystemLog) Then Process.Start(Gs_Cmn.DirSystemLog)
+                If My.Computer.FileSystem.DirectoryExists(Gs_Cmn.DirSystemLog) Then Process.Start(Gs_Cmn.ShellStartInfo(Gs_Cmn.DirSystemLog))
             Catch ex As Exception
                 Gs_Cmn.ShowMessageBoxEx(Me, ex.ToString, "エラー", MessageBoxIcon.Error)
             End Try

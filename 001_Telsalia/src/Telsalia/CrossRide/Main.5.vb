@@ -95,7 +95,7 @@ Partial Public Class Main
             Dim kickPath As String = String.Format("file:///{0}", KickHtmlPath.Replace("\"c, "/"c))
             If (String.IsNullOrEmpty(browsPath)) Then
                 ' With no browser path configured, the shell's default handler opens the file URI.
-                Process.Start(kickPath)
+                Process.Start(Gs_Cmn.ShellStartInfo(kickPath))
             Else
                 psi = New ProcessStartInfo() With {
                     .FileName = browsPath,

@@ -82,7 +82,7 @@ Public Class VERINFO
                 ps.Start()
             Else
                 'ブラウザー起動
-                Process.Start(p_strURL)
+                Process.Start(Gs_Cmn.ShellStartInfo(p_strURL))
             End If
         Catch ex As Exception
             ' The exception is rethrown so that the link handler logs it.
