@@ -1,5 +1,5 @@
-' Stands in for the groupware web server that the client talks to (its API as the client uses it:
-' ../shared/API.md), which can't be had here. Written from the client's calls. Keeps users, tokens,
+' Stands in for the groupware web server that the client talks to (its API as the client uses it),
+' which can't be had here. Written from the client's calls. Keeps users, tokens,
 ' presence, schedules, unread counts, cabinets, folders, files, locks and shortcuts in memory,
 ' seeded from a data file (stubs/seed.xml), and serves the downloader's update files from the
 ' folder "files" next to that data file. The licence request always answers 0 (not licensed).
@@ -385,7 +385,7 @@ Public Class StubServer
     Private Sub Login(ctx As HttpListenerContext, u As GsUser)
         Dim mailTo = "", sender = "", subject = "", sent = ""
         If u.UsesOtp Then
-            u.LastOtp = Rnd.Next(0, 1000000).ToString("000000")
+            u.LastOtp = Rnd.Next(0, 10000).ToString("0000")
             Directory.CreateDirectory(OtpDir)
             File.WriteAllText(Path.Combine(OtpDir, u.Id & ".txt"), u.LastOtp)
             mailTo = u.Mail : sender = MailFrom : subject = "One-time password" : sent = D(Date.Now)

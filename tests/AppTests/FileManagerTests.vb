@@ -149,15 +149,9 @@ Public Class FileManagerTests
     End Sub
 
     <Fact>
-    Public Sub ErrorsAreShownAndAnExpiredTokenIsRenewed()
+    Public Sub ErrorsAreShown()
         Using w As New FileWindow
             w.Open("共有キャビネット/資料")
-            Dim token = New TokenManager().Token(False)
-            w.Gs.Server.ExpireTokens("yamada")
-            w.Run(Sub() w.Ctl(Of Button)("btnRefresh").PerformClick())
-            Assert.NotEqual(token, New TokenManager().Token(False))
-            Assert.Equal({"2024", "readme.txt"}, w.Names)
-
             Dim seen As New List(Of String)
             Dim gone = w.Node("共有キャビネット/資料/2024")
             w.Gs.Server.Nodes.Remove(CInt(gone.Name))

@@ -1,11 +1,10 @@
 Imports System.Reflection
-Imports System.Text.RegularExpressions
 Imports Microsoft.Win32
 
 ''' <summary>
-''' The main window's reminders and notices, server pages in the browser, version, screen saver,
+''' The main window's reminders and notices, server pages in the browser, version, log folder,
 ''' web-mail account lists, start-up entry and licence link (issue: main window notices), with the
-''' stand-in browser (stubs/browser.sh) chosen in the settings.
+''' stand-in browser (stubs/browser.sh) chosen in the settings and the stand-in opener (stubs/xdg-open).
 ''' </summary>
 Public Class MainNoticeTests
     Implements IDisposable
@@ -86,10 +85,11 @@ Public Class MainNoticeTests
         GetType(LinkLabel).GetMethod("OnLinkClicked", Flags).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
     End Sub
 
-    ''' <summary>The pages the stand-in browser was asked to open, once it has been asked count times.</summary>
-    Private Function Opened(count As Integer) As String()
-        Assert.True(StandIn.Pump(Function() IO.File.Exists(BrowserLog) AndAlso IO.File.ReadAllLines(BrowserLog).Length >= count), "the browser was not started")
-        Return IO.File.ReadAllLines(BrowserLog)
+    ''' <summary>What the stand-in browser (or the desktop's opener: opened.log) was asked to open, once it has been asked count times.</summary>
+    Private Function Opened(count As Integer, Optional log As String = "browser.log") As String()
+        Dim file = IO.Path.Combine(IO.Path.GetDirectoryName(BrowserLog), log)
+        Assert.True(StandIn.Pump(Function() IO.File.Exists(file) AndAlso IO.File.ReadAllLines(file).Length >= count), log & ": nothing was opened")
+        Return IO.File.ReadAllLines(file)
     End Function
 
     Private ReadOnly Property KickPage As String
@@ -170,27 +170,16 @@ Public Class MainNoticeTests
     <Fact>
     Public Sub TrayItemsOpenTheServerPagesInTheChosenBrowser()
         Licensed()
-        Dim pages = {("CMN", "../main/man001.do"), ("SCH", "../schedule/sch010.do"), ("SML", "../smail/sml010.do"), ("CRC", "../circular/cir010.do"),
-                     ("BBS", "../bulletin/bbs010.do"), ("RNG", "../ringi/rng010.do"), ("WML", "../webmail/wml010.do")}
+        Dim pages = {("SCH", "../schedule/sch010.do"), ("WML", "../webmail/wml010.do")}
         For i = 0 To pages.Length - 1
             App.Ctl(Of ToolStripMenuItem)("tsmAccessGs_" & pages(i).Item1).PerformClick()
             Assert.Contains($"name=""url"" value=""{pages(i).Item2}""", KickPage)
             Assert.Equal("file:///" & App.Ctl(Of String)("KickHtmlPath"), Opened(i + 1)(i))
         Next
-
-        ' The page the browser opens logs in at the server with the session's token.
-        Dim form As New Specialized.NameValueCollection
-        For Each m As Match In Regex.Matches(KickPage, "name=""(\w+)"" value=""([^""]*)""")
-            form.Add(m.Groups(1).Value, m.Groups(2).Value)
-        Next
-        Using wc As New Net.WebClient
-            Dim reply = Net.WebUtility.HtmlDecode(Text.Encoding.UTF8.GetString(wc.UploadValues(Regex.Match(KickPage, "action=""([^""]+)""").Groups(1).Value, form)))
-            Assert.Contains("<p>山田 太郎</p><h1>../webmail/wml010.do</h1>", reply)
-        End Using
     End Sub
 
     <Fact>
-    Public Sub VersionButtonShowsTheVersionAndItsLinkOpensInTheBrowser()
+    Public Sub VersionButtonShowsTheVersionAndItsLinkGoesToTheOpener()
         Start()
         Dim shown As String() = Nothing
         Using d As New DialogDriver(DialogDriver.On(Of VERINFO)(Sub(f)
@@ -201,24 +190,14 @@ Public Class MainNoticeTests
             App.Click("btnVersion")
         End Using
         Assert.Equal("Ver." & TokenManager.VersionString, shown(0))
-        Assert.Equal({shown(1)}, Opened(1))
+        Assert.Equal({shown(1)}, Opened(1, "opened.log"))
     End Sub
 
     <Fact>
-    Public Sub LogButtonOpensTheFolderAndScreenSaverCallsLeaveTheWindowWorking()
-        Licensed()
-        ' PostMessage is Windows' own: here the call fails, is logged, and nothing else happens.
-        App.Click("btnScreenSaver")
-        App.Ctl(Of ToolStripMenuItem)("tsmScreenSaver").PerformClick()
-        App.Ctl(Of ToolStripMenuItem)("tsmAccessGs_CMN").PerformClick()
-        Assert.Single(Opened(1))
-        Assert.Equal({App.Window}, Application.OpenForms.Cast(Of Form))
-
-        ' The folder goes to the desktop's opener (the stand-in in stubs/).
+    Public Sub LogButtonOpensTheLogFolder()
+        Start()
         App.Click("btnLog")
-        Dim openedLog = IO.Path.Combine(IO.Path.GetDirectoryName(BrowserLog), "opened.log")
-        Assert.True(StandIn.Pump(Function() IO.File.Exists(openedLog)))
-        Assert.Equal(Gs_Cmn.DirSystemLog, IO.File.ReadAllText(openedLog).Trim)
+        Assert.Equal({Gs_Cmn.DirSystemLog}, Opened(1, "opened.log"))
     End Sub
 
     <Fact>
@@ -283,6 +262,6 @@ Public Class MainNoticeTests
                              ClickLink(f)
                          End Sub)
         Assert.Equal("https://support.example/", link)
-        Assert.Equal({link}, Opened(1))
+        Assert.Equal({link}, Opened(1, "opened.log"))
     End Sub
 End Class

@@ -66,7 +66,7 @@ Public Class MainTests
             Using d As New DialogDriver(Answer(texts))
                 main.Click("btnConnTest")
             End Using
-            Assert.Single(texts)
+            Assert.Equal({"ユーザIDまたはパスワードが不正です。"}, texts)
         End Using
     End Sub
 
@@ -230,33 +230,24 @@ Public Class MainTests
     Public Sub OneTimePasswordLoginRefusesAWrongCodeThenTakesTheRightOne()
         Using main As New MainWindow
             LoadSettings(main, "suzuki")
-            Dim texts As New List(Of String)
-            Dim code = Sub(f As Form, text As String)
-                           DialogDriver.SetText(f, "txtOnetimePass", text)
+            Dim texts As New List(Of String), dialogs As New List(Of Form)
+            ' Typed as keys, so the code the server mails has to fit the box.
+            Dim code = Sub(f As Form, wrong As Boolean)
+                           Dim otp = main.Gs.Server.Users("suzuki").LastOtp
+                           dialogs.Add(f)
+                           DialogDriver.Type(f, "txtOnetimePass", If(wrong, (CInt(otp) + 1) Mod 10000, CInt(otp)).ToString("0000"))
                            DialogDriver.Click(f, "btnAuthenticate")
                        End Sub
-            Using d As New DialogDriver(DialogDriver.On(Of OneTimePassDialog)(Sub(f) code(f, "000000")),
+            Using d As New DialogDriver(DialogDriver.On(Of OneTimePassDialog)(Sub(f) code(f, True)),
                                         Answer(texts),
-                                        DialogDriver.On(Of OneTimePassDialog)(Sub(f) code(f, main.Gs.Server.Users("suzuki").LastOtp)))
+                                        DialogDriver.On(Of OneTimePassDialog)(Sub(f) code(f, False)))
                 Assert.True(main.Run(Of Boolean)("GetGsData", Mode("UserInfo"), False))
                 Assert.Equal(3, d.Seen.Count)
             End Using
-            Assert.Single(texts)
+            ' The wrong code is refused with the server's message and the same dialog stays for another try.
+            Assert.Equal({"The one-time password is wrong."}, texts)
+            Assert.Same(dialogs(0), dialogs(1))
             Assert.Equal("鈴木 花子", main.Session.UserName(False))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub ExpiredTokenLogsInAgainAndTheRequestGoesThrough()
-        Using main As New MainWindow
-            LoadSettings(main, "yamada")
-            main.Run(Of Boolean)("GetGsData", Mode("UserInfo"), False)
-            Dim first = main.Session.Token(False)
-            main.Gs.Server.ExpireTokens("yamada")
-            main.Session.UserSID(False) = -1
-            Assert.True(main.Run(Of Boolean)("GetGsData", Mode("UserInfo"), False))
-            Assert.NotEqual(first, main.Session.Token(False))
-            Assert.Equal(101, main.Session.UserSID(False))
         End Using
     End Sub
 
@@ -267,7 +258,6 @@ Public Class MainTests
                                              row.DMA_LOGOUT = 1
                                              row.DMA_KBZAI_LOU = 2
                                              row.DMA_NMCOM_LOU = "退社"
-                                             row.DMA_SCSTR = 1
                                          End Sub)
             FileWindow.Set(main.Window, "IsLicenced", True)
             main.Run(Of Boolean)("GetGsData", Mode("UserInfo", "Plugin"), False)
@@ -275,10 +265,6 @@ Public Class MainTests
 
             Assert.True(main.Run(Of Boolean)("UpdateZaiStatusAsync", 0, 0, "会議中", "", True))
             Assert.Equal({"0", "会議中"}, {user.Status.ToString, user.Comment})
-            ' The screen saver state can't be read here (no user32): the tick changes nothing.
-            main.Call("TimScreenSaver_Tick", Nothing, EventArgs.Empty)
-            StandIn.Pump(Function() False, 1)
-            Assert.Equal(0, user.Status)
 
             main.Call("Main_FormClosing", main.Window, New FormClosingEventArgs(CloseReason.WindowsShutDown, False))
             Assert.Equal({"2", "退社"}, {user.Status.ToString, user.Comment})

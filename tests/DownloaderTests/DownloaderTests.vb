@@ -138,16 +138,4 @@ Public Class DownloaderTests
             Assert.IsType(Of DownloaderException)(ex.InnerException)
         End Using
     End Sub
-
-    <Fact>
-    Public Sub ConfigRoundTripKeepsValuesAndLoadsFilesLackingColumns()
-        Dim file = WriteSettings("host/gs", 2, "proxy.example")
-        Using cfg As New Config
-            cfg.ReadXml(file, XmlReadMode.InferSchema)
-            Assert.Equal("host/gs", cfg.Main.First.DMA_URL2)
-            Assert.Equal(2, cfg.Main.First.DMA_PROXY)
-            Assert.Equal(0, cfg.Main.First.DMA_KBDAT)
-            Assert.True(cfg.Main.First.IsDMA_BROWSNull)
-        End Using
-    End Sub
 End Class

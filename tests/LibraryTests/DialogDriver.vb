@@ -26,15 +26,28 @@ Friend Class DialogDriver
         f.Controls.Find(name, True).Single().Text = text
     End Sub
 
+    ''' <summary>
+    ''' Types over a box's text as key presses (WM_CHAR through the box's own window procedure), so
+    ''' that its MaxLength and key filters apply as they do for a user.
+    ''' </summary>
+    Public Shared Sub Type(f As Form, name As String, text As String)
+        Dim box = DirectCast(f.Controls.Find(name, True).Single(), TextBoxBase)
+        Dim proc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        box.SelectAll()
+        For Each c In text
+            proc.Invoke(box, {Message.Create(box.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+        Next
+    End Sub
+
     Public Shared Sub Click(f As Form, name As String)
         DirectCast(f.Controls.Find(name, True).Single(), IButtonControl).PerformClick()
     End Sub
 
     Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
-        If Steps.Count = 0 Then Ticker.Stop() : Return
         Dim top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible)
+        ' The deadline holds after the last step too: a dialog that no step expects is closed then.
         If Date.Now > Deadline Then top?.Close() : Return
-        If top Is Nothing OrElse Not Steps.Peek().Key.IsInstanceOfType(top) Then Return
+        If Steps.Count = 0 OrElse top Is Nothing OrElse Not Steps.Peek().Key.IsInstanceOfType(top) Then Return
         Dim act = Steps.Dequeue().Value
         Seen.Add(top.GetType)
         ' Run after this tick: a dialog the step opens runs its own loop, where the next ticks answer it.

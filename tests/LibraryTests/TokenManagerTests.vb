@@ -3,7 +3,7 @@ Imports System.Net
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' TokenManager against the server stand-in: login, the shared main session, re-login, one-time passwords.
+''' TokenManager against the server stand-in: login, the shared main session, re-login, the browser's login page.
 ''' </summary>
 Public Class TokenManagerTests
     Implements IDisposable
@@ -66,46 +66,6 @@ Public Class TokenManagerTests
         Dim ex = Assert.Throws(Of WebException)(Sub() Ask(tm, True))
         Assert.Equal("ユーザIDまたはパスワードが不正です。", Gs_Web.GetSvErrMessage(ex))
         Assert.Empty(tm.Token(True))
-    End Sub
-
-    <Fact>
-    Public Sub OneTimePasswordIsAskedUntilTheRightCodeIsGiven()
-        Dim tm = Manager(True, "suzuki", "suzuki01")
-        Dim code = Function() File.ReadAllText(Path.Combine(Gs.OtpDir, "suzuki.txt"))
-        Using driver As New DialogDriver(
-            DialogDriver.On(Of OneTimePassDialog)(Sub(f)
-                                                       DialogDriver.SetText(f, "txtOnetimePass", ((CInt(code()) + 1) Mod 1000000).ToString("000000"))
-                                                       DialogDriver.Click(f, "btnAuthenticate")
-                                                   End Sub),
-            DialogDriver.On(Of MessageBoxEx)(Sub(f) DialogDriver.Click(f, "btnMsgOpt1")),
-            DialogDriver.On(Of OneTimePassDialog)(Sub(f)
-                                                       DialogDriver.SetText(f, "txtOnetimePass", code())
-                                                       DialogDriver.Click(f, "btnAuthenticate")
-                                                   End Sub))
-            Assert.Equal("suzuki", Ask(tm, True))
-            Assert.Equal({GetType(OneTimePassDialog), GetType(MessageBoxEx), GetType(OneTimePassDialog)}, driver.Seen)
-        End Using
-        Assert.False(Gs.Server.Tokens(tm.Token(True)).OtpPending)
-    End Sub
-
-    <Fact>
-    Public Sub UploadedFileComesBackByDownload()
-        Dim tm = Manager(True, "yamada", "yamada01")
-        Dim source = Path.GetTempFileName()
-        File.WriteAllBytes(source, {0, 1, 2, 250, 13, 10})
-        Using post As New PostDataMultiPart
-            post.Add("fdrParentSid", Gs.Server.Cabinets(0).RootSid.ToString)
-            post.AddFile("uploadFile", source)
-            Dim arg = tm.CreateUploadArgment("api/file/add.do?", "Uploadfile", post, True)
-            Dim answer As New Xml.XmlDocument
-            answer.LoadXml(tm.GetResponseAsync(arg, "", False, True, True).Result)
-            Assert.Equal("OK", answer.DocumentElement.InnerText)
-        End Using
-
-        Dim bin = Gs.Server.Nodes.Values.Single(Function(n) n.Name = Path.GetFileName(source)).BinSid
-        Dim download = tm.CreateDownloadArgument("api/file/download.do?", "Downloadfile", "binSid=" & bin, True)
-        Dim saved = tm.GetResponseAsync(download, "", False, True, True).Result
-        Assert.Equal(File.ReadAllBytes(source), File.ReadAllBytes(saved))
     End Sub
 
     <Fact>

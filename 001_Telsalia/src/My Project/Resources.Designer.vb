@@ -157,12 +157,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property icon_gs As System.Drawing.Bitmap
-            Get
-                Return CType(ResourceManager.GetObject("icon_gs"), System.Drawing.Bitmap)
-            End Get
-        End Property
-
         Friend ReadOnly Property icon_kojin As System.Drawing.Bitmap
             Get
                 Return CType(ResourceManager.GetObject("icon_kojin"), System.Drawing.Bitmap)

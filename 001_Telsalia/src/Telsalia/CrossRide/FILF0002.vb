@@ -72,7 +72,7 @@ Public Class FILF0002
 
     Protected ReadOnly Property GS_WEB() As clsGS_WEB
         Get
-            Return _TokenManager.GsWeb
+            Return _TokenManager.MainGsWeb
         End Get
     End Property
 

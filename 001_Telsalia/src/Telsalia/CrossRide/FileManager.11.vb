@@ -367,8 +367,8 @@ Partial Public Class FileManager
             End If
 
             ' The size check comes after backup and confirmation. An oversized file returns False
-            ' with the form left unlocked. While the limit is not loaded (0) the server decides.
-            If MaxFileSize > 0 AndAlso MaxFileSize < Gs_Cmn.GetFileSize(inf.FilePath) Then 'ファイルサイズが大きい場合
+            ' with the form left unlocked.
+            If MaxFileSize < Gs_Cmn.GetFileSize(inf.FilePath) Then 'ファイルサイズが大きい場合
                 'アップロードしない
                 Gs_Cmn.ShowMessageBoxEx(Me, String.Format(FMT_ERROR_OVERFLOW_FIL, Gs_Cmn.GetDisplayFileSize(MaxFileSize, FileSizeUnit.MB, False)), "エラー", MessageBoxIcon.Exclamation)
                 Return False

@@ -355,8 +355,6 @@ Partial Public Class FileManager
                 Header_SetItem(hwnd, header.Index, hdi)
             Next
 
-        Catch ex As EntryPointNotFoundException
-            ' user32 is not there (Mono): the list is sorted without the header arrows.
         Catch ex As Exception
             WriteLog(ex, LogType.Error)
 

@@ -18,7 +18,7 @@ Public Class INPPASS
 
     Protected ReadOnly Property GS_WEB As clsGS_WEB
         Get
-            Return TokenManager.Item(IsSub)
+            Return TokenManager(IsSub)
         End Get
     End Property
 

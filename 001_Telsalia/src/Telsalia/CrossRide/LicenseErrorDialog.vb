@@ -23,14 +23,8 @@ Public Class LicenseErrorDialog
     Private Sub LlbURL_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles llbURL.LinkClicked
 
         Try
-            ' If LinkData was never set, ToString throws; that is caught and logged. Like the
-            ' version dialog's link, it opens in the browser chosen in the main window's settings.
-            Dim browser As String = If(TryCast(Owner, Main)?.GetBrowserPath(), String.Empty)
-            If String.IsNullOrEmpty(browser) Then
-                Process.Start(Gs_Cmn.ShellStartInfo(e.Link.LinkData.ToString))
-            Else
-                Process.Start(browser, """" & e.Link.LinkData.ToString & """")
-            End If
+            ' If LinkData was never set, ToString throws; that is caught and logged.
+            Process.Start(Gs_Cmn.ShellStartInfo(e.Link.LinkData.ToString))
 
 
         Catch ex As Exception

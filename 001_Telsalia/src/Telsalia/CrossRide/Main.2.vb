@@ -241,8 +241,7 @@ Namespace Telsalia.CrossRide
 
         Private Sub BtnVersion_Click(sender As Object, e As System.EventArgs) Handles btnVersion.Click
             Try
-                ' The dialog's link opens in the browser chosen in the settings.
-                Using dlgDate As New VERINFO(TokenManager.VersionString) With {.BaseBrowser = GetBrowserPath()}
+                Using dlgDate As New VERINFO(TokenManager.VersionString)
                     dlgDate.ShowDialog(Me)
                 End Using
             Catch ex As Exception
@@ -522,7 +521,7 @@ Namespace Telsalia.CrossRide
                     End If
 
                     ' Group entries are never announced. An entry whose start matches several
-                    ' target minutes gets one notification, for the first match.
+                    ' target minutes gets one notification per match.
                     ScheduleList _
                         .Where(Function(s) Not s.IsGroup) _
                         .ToList _
@@ -532,7 +531,7 @@ Namespace Telsalia.CrossRide
                                          If item.StartTime.EqualsByMinute(d) Then
                                              Dim a_FormTitle As String = item.StartDateTimeString
                                              ShowBubbleInfo("「" & item.Title & "」" & a_FormTitle & "の" & DateDiff(DateInterval.Minute, LastCheckTime, d) & "分前です。", a_FormTitle & "の予定です。", item)
-                                             Exit For
+                                             Continue For
                                          End If
 
                                      Next
@@ -586,7 +585,7 @@ Namespace Telsalia.CrossRide
             Dim a_Running As Boolean = False
             Try
                 SystemParametersInfo(SPI_GETSCREENSAVERRUNNING, 0, a_Running, 0)
-            Catch ex As DllNotFoundException
+            Catch ex As EntryPointNotFoundException
                 ' Without user32 (not Windows) the screen saver state can't be read: nothing to do.
                 Exit Sub
             End Try

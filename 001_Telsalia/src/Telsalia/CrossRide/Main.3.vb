@@ -14,6 +14,23 @@ Namespace Telsalia.CrossRide
 Partial Public Class Main
     Inherits Form
 
+    '■メインフォームのContextMenuに関するイベント
+    '　メニューを閉じる
+    ''' <summary>
+    ''' コンテキストメニュー「閉じる」クリック時処理
+    ''' </summary>
+    Private Sub ContextCloseForm(sender As Object, e As EventArgs) Handles tsmShutdown.Click
+        '■Form Closingイベントを起動せず、メインフォームを閉じる
+        '　メインフォームのcloseイベントでは自フォーム終了のみで終了処理を行っている
+        '　このため、このイベントでは自フォームを隠す(非表示にする)ことで終了したように見せかける
+        '　(タイムアップ時なども同コマンドにより終了させる)
+        '　同様に、アクティブ状態に復元する際は非表示であったフォームを表示する
+        Call SwitchActiveStatus(False)
+    End Sub
+    '  メインフォームを開く
+    Private Sub ContextOpenMainForm(sender As Object, e As EventArgs) Handles tsmActivateMain.Click
+        Call SwitchActiveStatus(True)
+    End Sub
 
     ''' <summary>
     ''' フォーム初期処理

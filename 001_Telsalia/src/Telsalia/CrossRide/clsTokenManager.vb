@@ -35,7 +35,7 @@ Public Class clsTokenManager
     Public Property IsUpdateXML As Boolean = False
     Public Property SettingXMLPath As String = String.Empty
 
-    Public ReadOnly Property GsWeb() As clsGS_WEB
+    Public ReadOnly Property MainGsWeb() As clsGS_WEB
         Get
             Return _M_GsWeb
         End Get
@@ -45,7 +45,7 @@ Public Class clsTokenManager
     ''' Default property, so manager(True) returns this instance's sub client and manager(False) the
     ''' shared main client.
     ''' </summary>
-    Default Public ReadOnly Property Item(ByVal isSub As Boolean) As clsGS_WEB
+    Default Public ReadOnly Property GsWeb(ByVal isSub As Boolean) As clsGS_WEB
         Get
             Select Case isSub
                 Case True
@@ -67,10 +67,10 @@ Public Class clsTokenManager
 
     Public Property GSessionURL(ByVal isSub As Boolean) As String
         Get
-            Return Me.Item(isSub).GSessionUrl
+            Return Me.GsWeb(isSub).GSessionUrl
         End Get
         Set(value As String)
-            Me.Item(isSub).GSessionUrl = value
+            Me.GsWeb(isSub).GSessionUrl = value
         End Set
     End Property
 
@@ -85,10 +85,10 @@ Public Class clsTokenManager
 
     Public Property ProxyAddress(ByVal isSub As Boolean) As String
         Get
-            Return Me.Item(isSub).ProxyAddress
+            Return Me.GsWeb(isSub).ProxyAddress
         End Get
         Set(value As String)
-            Me.Item(isSub).ProxyAddress = value
+            Me.GsWeb(isSub).ProxyAddress = value
         End Set
     End Property
 
@@ -202,7 +202,7 @@ Public Class clsTokenManager
 
             ' Asks with user ID and password rather than the token, so it still works when the
             ' token is the thing that failed.
-            recv = Item(isSub).GetHttpWebResponse(Item(isSub).GetUrl("api/cmn/otpcheck.do?"), IDUSR(isSub), PSWRD(isSub), String.Format("GSCrossRide v{0}", CR_Version), Encoding.ASCII.GetBytes(param.ToString))
+            recv = GsWeb(isSub).GetHttpWebResponse(GsWeb(isSub).GetUrl("api/cmn/otpcheck.do?"), IDUSR(isSub), PSWRD(isSub), String.Format("GSCrossRide v{0}", CR_Version), Encoding.ASCII.GetBytes(param.ToString))
 
             xd.LoadXml(recv)
             ' Index 1 assumes the reply has an XML declaration, so the root element is the second
@@ -271,7 +271,7 @@ Public Class clsTokenManager
                 If Not String.IsNullOrWhiteSpace(logContent) Then
                     clsCOMMON.WriteLog(logContent, clsCOMMON.Log_Type.Output_Debug)
                 End If
-                strRes = Item(isSub).Download(url, timeout, TOKEN(isSub), userAgent, postData)
+                strRes = GsWeb(isSub).Download(url, timeout, TOKEN(isSub), userAgent, postData)
                 Return strRes
             Catch ex As GSApiTokenException
                 Select Case ex.Ecode
@@ -315,7 +315,7 @@ Public Class clsTokenManager
 
             ' There is exactly one retry with the new token. A second token error propagates
             ' as-is.
-            strRes = Item(isSub).Download(url, timeout, TOKEN(isSub), userAgent, postData)
+            strRes = GsWeb(isSub).Download(url, timeout, TOKEN(isSub), userAgent, postData)
 
             Return strRes
 
@@ -369,7 +369,7 @@ Public Class clsTokenManager
                     clsCOMMON.WriteLog(logContent, clsCOMMON.Log_Type.Output_Debug)
                 End If
 
-                strRes = Item(isSub).Upload(url, timeout, TOKEN(isSub), userAgent, postData)
+                strRes = GsWeb(isSub).Upload(url, timeout, TOKEN(isSub), userAgent, postData)
                 Return strRes
 
             Catch ex As GSApiTokenException
@@ -405,7 +405,7 @@ Public Class clsTokenManager
                 clsCOMMON.WriteLog(logContent, clsCOMMON.Log_Type.Output_Debug)
             End If
 
-            strRes = Item(isSub).Upload(url, timeout, TOKEN(isSub), userAgent, postData)
+            strRes = GsWeb(isSub).Upload(url, timeout, TOKEN(isSub), userAgent, postData)
             Return strRes
 
         Catch ex As Exception
@@ -458,7 +458,7 @@ Public Class clsTokenManager
                     clsCOMMON.WriteLog(logContent, clsCOMMON.Log_Type.Output_Debug)
                 End If
 
-                strRes = Item(isSub).GetHttpWebResponse(url, timeout, TOKEN(isSub), userAgent, postData)
+                strRes = GsWeb(isSub).GetHttpWebResponse(url, timeout, TOKEN(isSub), userAgent, postData)
 
                 Return strRes
             Catch ex As GSApiTokenException
@@ -490,7 +490,7 @@ Public Class clsTokenManager
                 clsCOMMON.WriteLog(logContent, clsCOMMON.Log_Type.Output_Debug)
             End If
 
-            strRes = Item(isSub).GetHttpWebResponse(url, timeout, TOKEN(isSub), userAgent, postData)
+            strRes = GsWeb(isSub).GetHttpWebResponse(url, timeout, TOKEN(isSub), userAgent, postData)
 
             Return strRes
 
@@ -618,7 +618,7 @@ Public Class clsTokenManager
 
             ' Signs in with the stored user ID and password, an empty body and AUTH_TIMEOUT
             ' (180000 ms, 3 minutes), which allows for a slow sign-in.
-            strRes = Item(isSub).GetHttpWebResponse(Item(isSub).GetUrl("api/cmn/login.do?"), AUTH_TIMEOUT, IDUSR(isSub), PSWRD(isSub), String.Format("GSCrossRide v{0}", CR_Version), New Byte() {})
+            strRes = GsWeb(isSub).GetHttpWebResponse(GsWeb(isSub).GetUrl("api/cmn/login.do?"), AUTH_TIMEOUT, IDUSR(isSub), PSWRD(isSub), String.Format("GSCrossRide v{0}", CR_Version), New Byte() {})
 
             Using ds As DataSet = New DataSet()
                 Using sr = New System.IO.StringReader(strRes)
