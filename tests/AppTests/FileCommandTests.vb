@@ -32,7 +32,7 @@ Public Class FileCommandTests
     End Sub
 
     Private Shared Sub ClickUpload(w As FileWindow)
-        w.Answer(Of UploadDialog)(Sub(f) FileWindow.Click(f, "btnUpload"))
+        w.Answer(Of UploadDialog)(Sub(f) DialogDriver.Click(f, "btnUpload"))
     End Sub
 
     <Fact>
@@ -41,11 +41,11 @@ Public Class FileCommandTests
             w.Open("共有キャビネット/資料")
             ' An empty name is refused by the input box; the second try gives a name.
             Dim seen As New List(Of String)
-            w.Answer(Of InputBoxEx)(Sub(f) FileWindow.Click(f, "btnOK"))
+            w.Answer(Of InputBoxEx)(Sub(f) DialogDriver.Click(f, "btnOK"))
             w.AnswerMessage("OK", seen)
             w.Answer(Of InputBoxEx)(Sub(f)
                                         f.Controls.Find("txbResult", True).Single.Text = "議事録"
-                                        FileWindow.Click(f, "btnOK")
+                                        DialogDriver.Click(f, "btnOK")
                                     End Sub)
             w.Run(Sub() w.Ctl(Of Button)("btnAddDir").PerformClick())
             Assert.Equal({"必ず入力してください。"}, seen)
@@ -89,7 +89,7 @@ Public Class FileCommandTests
             w.Answer(Of UploadDialog)(Sub(f)
                                           DropOn(f, Path.Combine(Local, "報告"), lone)
                                           StandIn.Pump(Function() CType(f.Controls.Find("dgvUpload", True).Single, DataGridView).Rows.Count = 2)
-                                          FileWindow.Click(f, "btnUpload")
+                                          DialogDriver.Click(f, "btnUpload")
                                       End Sub)
             w.Run(Sub() w.Ctl(Of Button)("btnAddFile").PerformClick())
             Assert.Equal("draft", Text(w.Item("共有キャビネット/作業/報告/下書き/案.txt")))
@@ -113,7 +113,7 @@ Public Class FileCommandTests
             ' The dialog stays open after the refusal; its cancel button closes it.
             ClickUpload(w)
             w.AnswerMessage("OK", seen)
-            w.Answer(Of UploadDialog)(Sub(f) FileWindow.Click(f, "btnCancel"))
+            w.Answer(Of UploadDialog)(Sub(f) DialogDriver.Click(f, "btnCancel"))
             Drop(w, big)
             Assert.StartsWith("ファイルの容量が1MBを超えているため、アップロードできません。", seen.Single)
             Assert.Null(w.Item("共有キャビネット/作業/big.bin"))
@@ -155,7 +155,7 @@ Public Class FileCommandTests
 
             ' Add as new for the folder, skip the file.
             choose(0, False)
-            w.Answer(Of OverwriteDialog)(Sub(f) FileWindow.Click(f, "btnSkip"))
+            w.Answer(Of OverwriteDialog)(Sub(f) DialogDriver.Click(f, "btnSkip"))
             ClickUpload(w)
             File.WriteAllText(readme, "skipped")
             Drop(w, Path.Combine(Local, "2024"), readme)
@@ -163,7 +163,7 @@ Public Class FileCommandTests
             Assert.Equal("new readme", Text(w.Item("共有キャビネット/資料/readme.txt")))
 
             ' Cancel drops the whole batch.
-            w.Answer(Of OverwriteDialog)(Sub(f) FileWindow.Click(f, "btnCancel"))
+            w.Answer(Of OverwriteDialog)(Sub(f) DialogDriver.Click(f, "btnCancel"))
             Dim count = w.Gs.Server.Nodes.Count
             Drop(w, readme)
             Assert.Equal(count, w.Gs.Server.Nodes.Count)
@@ -272,8 +272,8 @@ Public Class FileCommandTests
             w.Answer(Of OverwriteDialog)(Sub(f) DirectCast(f.Controls.Find("flpFileInfo", True).Single.Controls(1).Controls.Find("btnFile", True).Single, Button).PerformClick())
             w.Answer(Of UploadDialog)(Sub(f)
                                           w.AnswerMessage("OK", seen)
-                                          w.Answer(Of UploadDialog)(Sub(d) FileWindow.Click(d, "btnCancel"))
-                                          FileWindow.Click(f, "btnUpload")
+                                          w.Answer(Of UploadDialog)(Sub(d) DialogDriver.Click(d, "btnCancel"))
+                                          DialogDriver.Click(f, "btnUpload")
                                       End Sub)
             Drop(w, MakeFile("readme.txt", "mine"))
             Assert.StartsWith("The file is locked by another user.", seen.Single)
@@ -287,7 +287,7 @@ Public Class FileCommandTests
             w.Open("共有キャビネット")
             Dim sid = w.Item("共有キャビネット/top.txt").Sid
             w.Select("top.txt")
-            w.Answer(Of RemoveFileDialog)(Sub(f) FileWindow.Click(f, "btnNo"))
+            w.Answer(Of RemoveFileDialog)(Sub(f) DialogDriver.Click(f, "btnNo"))
             w.Run(Sub() w.Ctl(Of Button)("btnDelete").PerformClick())
             Assert.NotNull(w.Item("共有キャビネット/top.txt"))
 
@@ -296,7 +296,7 @@ Public Class FileCommandTests
             w.Answer(Of RemoveFileDialog)(Sub(f)
                                               listed = CType(f.Controls.Find("lstFiles", True).Single, ListBox).Items.Cast(Of String).ToArray
                                               f.Controls.Find("txbComment", True).Single.Text = "古い版 & 不要"
-                                              FileWindow.Click(f, "btnYes")
+                                              DialogDriver.Click(f, "btnYes")
                                           End Sub)
             w.Run(Sub() w.Ctl(Of Button)("btnDelete").PerformClick())
             Assert.Equal({"top.txt"}, listed)

@@ -13,10 +13,7 @@ Public Class FileWindow
     Public ReadOnly Property Gs As New StandIn
     Public ReadOnly Property Main As Main
     Public ReadOnly Property Window As FileManager
-    Private ReadOnly Steps As New Queue(Of KeyValuePair(Of Type, Action(Of Form)))
-    Private WithEvents Ticker As New Windows.Forms.Timer With {.Interval = 50}
-    Private Busy As Boolean
-    Private ReadOnly Deadline As Date = Date.Now.AddSeconds(60)
+    Private ReadOnly Dialogs As New DialogDriver
 
     Public Sub New(Optional fgdsd As Integer = 0, Optional fgupd As Integer = 0, Optional lockOn As Boolean = True)
         ' Awaits inside the forms come back through the window messages that Pump runs.
@@ -110,7 +107,7 @@ Public Class FileWindow
         stepAction()
         Dim quietSince = Date.MaxValue
         Assert.True(StandIn.Pump(Function()
-                                     If Not Idle() OrElse Steps.Count > 0 OrElse OpenDialogs.Any Then quietSince = Date.MaxValue : Return False
+                                     If Not Idle() OrElse Dialogs.Pending > 0 OrElse OpenDialogs.Any Then quietSince = Date.MaxValue : Return False
                                      If quietSince = Date.MaxValue Then quietSince = Date.Now
                                      Return Date.Now - quietSince > TimeSpan.FromMilliseconds(400)
                                  End Function), "the step did not end")
@@ -138,8 +135,7 @@ Public Class FileWindow
 
     ''' <summary>Answers the next modal dialog of type T (in the order given) when it shows.</summary>
     Public Sub Answer(Of T As Form)(act As Action(Of T))
-        Steps.Enqueue(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) act(DirectCast(f, T))))
-        Ticker.Start()
+        Dialogs.Add(DialogDriver.On(act))
     End Sub
 
     ''' <summary>Answers the next message box with the button of that text, noting its message.</summary>
@@ -150,32 +146,12 @@ Public Class FileWindow
                                     f.Controls.Find("tlpMsgBtns", True).Single.Controls.OfType(Of Button).First(Function(b) b.Visible AndAlso b.Text.Contains(button)).PerformClick()
                                 End Sub)
     End Sub
-
-    Public Shared Sub Click(f As Form, name As String)
-        DirectCast(f.Controls.Find(name, True).Single, Button).PerformClick()
-    End Sub
-
-    Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
-        If Steps.Count = 0 OrElse Busy Then Ticker.Enabled = Steps.Count > 0 : Return
-        Dim top = OpenDialogs.LastOrDefault
-        ' Past the deadline the dialogs are closed, so that a test fails instead of waiting forever.
-        If Date.Now > Deadline Then top?.Close() : Return
-        If top Is Nothing OrElse Not Steps.Peek.Key.IsInstanceOfType(top) Then Return
-        ' Run after this tick has returned (Mono runs no tick inside another): a dialog the step
-        ' opens runs its own loop, where the next ticks answer it.
-        Dim act = Steps.Dequeue().Value
-        Busy = True
-        top.BeginInvoke(Sub()
-                            Busy = False
-                            act(top)
-                        End Sub)
-    End Sub
 #End Region
 
     Public Sub Dispose() Implements IDisposable.Dispose
         ' A dialog left open by a failed step would hold the test run.
         OpenDialogs.ToList.ForEach(Sub(f) f.Close())
-        Ticker.Dispose()
+        Dialogs.Dispose()
         Window?.Close()
         Main?.Dispose()
         Gs.Dispose()

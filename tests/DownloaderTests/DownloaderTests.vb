@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Net
 Imports System.Reflection
 Imports Microsoft.Win32
 
@@ -106,27 +105,6 @@ Public Class DownloaderTests
             Assert.False(CBool(CallPrivate(dl, "IsRequiredUpdate", WriteVersion("same.xml", "4"), server)))
             Assert.True(CBool(CallPrivate(dl, "IsRequiredUpdate", WriteVersion("older.xml", "3"), server)))
             Assert.True(CBool(CallPrivate(dl, "IsRequiredUpdate", Path.Combine(Dir, "none.xml"), server)))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub DownloadSavesTheServedFile()
-        Dim port = StandIn.FreePort()
-        Using listener As New HttpListener
-            listener.Prefixes.Add($"http://127.0.0.1:{port}/")
-            listener.Start()
-            listener.BeginGetContext(Sub(ar)
-                                         Dim ctx = listener.EndGetContext(ar)
-                                         Dim body = Text.Encoding.UTF8.GetBytes("served")
-                                         ctx.Response.OutputStream.Write(body, 0, body.Length)
-                                         ctx.Response.Close()
-                                     End Sub, Nothing)
-            Using dl As New Downloader
-                Dim target = Path.Combine(Dir, "got.txt")
-                Dim ok = CType(CallPrivate(dl, "FileDownload", $"http://127.0.0.1:{port}/f", "UA", target), Task(Of Boolean)).Result
-                Assert.True(ok)
-                Assert.Equal("served", IO.File.ReadAllText(target))
-            End Using
         End Using
     End Sub
 

@@ -1,21 +1,35 @@
 ''' <summary>
-''' Answers the modal dialogs a call opens on this thread: each step waits for a visible form of its
-''' kind and acts on it, in order. Create it before the call that shows the dialogs.
+''' Answers the modal dialogs a call opens on this thread: each step waits for a modal dialog of its
+''' kind and acts on it, in order. Create it (or Add the step) before the call that shows the dialog.
 ''' </summary>
 Friend Class DialogDriver
     Implements IDisposable
 
     Private ReadOnly Steps As New Queue(Of KeyValuePair(Of Type, Action(Of Form)))
     Private WithEvents Ticker As New Timer With {.Interval = 100}
+    ''' <summary>A step has been taken from the queue and waits to run.</summary>
+    Private Busy As Boolean
     ''' <summary>The kinds of form each step acted on, in order.</summary>
     Public ReadOnly Property Seen As New List(Of Type)
-    ''' <summary>Past this, open dialogs are closed so that a test fails instead of waiting forever.</summary>
-    Private ReadOnly Deadline As Date = Date.Now.AddSeconds(30)
+    ''' <summary>Past this (30 s after the last step was added), open dialogs are closed so that a test fails instead of waiting forever.</summary>
+    Private Deadline As Date = Date.Now.AddSeconds(30)
 
     Public Sub New(ParamArray steps As KeyValuePair(Of Type, Action(Of Form))())
-        Array.ForEach(steps, AddressOf Me.Steps.Enqueue)
+        Array.ForEach(steps, AddressOf Add)
+    End Sub
+
+    Public Sub Add(stepToAdd As KeyValuePair(Of Type, Action(Of Form)))
+        Steps.Enqueue(stepToAdd)
+        Deadline = Date.Now.AddSeconds(30)
         Ticker.Start()
     End Sub
+
+    ''' <summary>Steps that have not acted yet.</summary>
+    Public ReadOnly Property Pending As Integer
+        Get
+            Return Steps.Count
+        End Get
+    End Property
 
     ''' <summary>A step for a form of type T.</summary>
     Public Shared Function [On](Of T As Form)(act As Action(Of T)) As KeyValuePair(Of Type, Action(Of Form))
@@ -44,14 +58,20 @@ Friend Class DialogDriver
     End Sub
 
     Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
-        Dim top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible)
+        If Busy Then Return
+        Dim top = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
         ' The deadline holds after the last step too: a dialog that no step expects is closed then.
         If Date.Now > Deadline Then top?.Close() : Return
         If Steps.Count = 0 OrElse top Is Nothing OrElse Not Steps.Peek().Key.IsInstanceOfType(top) Then Return
         Dim act = Steps.Dequeue().Value
         Seen.Add(top.GetType)
-        ' Run after this tick: a dialog the step opens runs its own loop, where the next ticks answer it.
-        top.BeginInvoke(act, top)
+        ' Run after this tick has returned (Mono runs no tick inside another): a dialog the step opens
+        ' runs its own loop, where the next ticks answer it.
+        Busy = True
+        top.BeginInvoke(Sub()
+                            Busy = False
+                            act(top)
+                        End Sub)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

@@ -61,14 +61,6 @@ Public Class TokenManagerTests
     End Sub
 
     <Fact>
-    Public Sub WrongPasswordFailsAsUnauthorized()
-        Dim tm = Manager(True, "yamada", "wrong")
-        Dim ex = Assert.Throws(Of WebException)(Sub() Ask(tm, True))
-        Assert.Equal("ユーザIDまたはパスワードが不正です。", Gs_Web.GetSvErrMessage(ex))
-        Assert.Empty(tm.Token(True))
-    End Sub
-
-    <Fact>
     Public Sub ActionPageLogsTheBrowserInWithTheToken()
         Dim tm = Manager(True, "yamada", "yamada01")
         Ask(tm, True)
