@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Text
+Imports System.Text.RegularExpressions
 Imports System.Xml
 Imports System.Net
 Imports System.Web
@@ -30,9 +31,9 @@ Partial Public Class CMNF0001
 
                 Using writer As New StringWriter()
                     dtbWMAIL.WriteXml(writer)
-                    ' Every space is removed, including spaces inside cell values, along with all
+                    ' The indentation at the start of each line is removed, along with all
                     ' line breaks, so the XML is stored as one line.
-                    strWMAILSTR = writer.ToString().Replace(Environment.NewLine, "").Replace(" ", "")
+                    strWMAILSTR = Regex.Replace(writer.ToString(), "^ +", "", RegexOptions.Multiline).Replace(Environment.NewLine, "")
                 End Using
             Finally
                 If (dtbWMAIL IsNot Nothing) Then
