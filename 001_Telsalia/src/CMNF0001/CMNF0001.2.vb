@@ -165,14 +165,14 @@ Partial Public Class CMNF0001
             ' address is used.
             If (rbnPROX1.Checked = p_blnSystemProxy) Then
                 '起動時のシステムプロキシ設定
-                p_objWebProxy = New WebProxy(cmbURL1.Text & m_strOSProxy)
+                p_objWebProxy = New WebProxy("http://" & m_strOSProxy)
 
             ElseIf (rbnPROX2.Checked = p_blnSystemProxy) Then
                 'プロキシ使用しない（強制）設定
                 p_objWebProxy = Nothing
             Else
                 'ユーザー指定IP、Portの設定
-                p_objWebProxy = New WebProxy(cmbURL1.Text & txtPRADD.Text & ":" & txtPRPOR.Text)
+                p_objWebProxy = New WebProxy("http://" & txtPRADD.Text & ":" & txtPRPOR.Text)
             End If
 
         Catch ex As Exception

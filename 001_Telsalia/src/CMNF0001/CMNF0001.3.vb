@@ -447,11 +447,27 @@ Partial Public Class CMNF0001
                 'プロキシ取得
                 m_strOSProxy = objRegKey.GetValue("ProxyServer").ToString
 
+                'プロトコル別指定の場合はhttpの指定(無ければ先頭)を使用
+                If m_strOSProxy.Contains("=") Then
+                    Dim strEntry As String = m_strOSProxy.Split(";"c)(0)
+                    For Each strItem As String In m_strOSProxy.Split(";"c)
+                        If strItem.Trim().StartsWith("http=", StringComparison.OrdinalIgnoreCase) Then
+                            strEntry = strItem.Trim()
+                            Exit For
+                        End If
+                    Next
+                    m_strOSProxy = strEntry.Substring(strEntry.IndexOf("="c) + 1)
+                End If
+
                 ':で分割
                 strAddress = m_strOSProxy.Split(":"c)
 
                 lblOSProxy_Add.Text = strAddress(0)
-                lblOSProxy_Port.Text = strAddress(1)
+                If strAddress.Length > 1 Then
+                    lblOSProxy_Port.Text = strAddress(1)
+                Else
+                    lblOSProxy_Port.Text = String.Empty
+                End If
 
             End If
 
@@ -494,13 +510,13 @@ Partial Public Class CMNF0001
                 Case ENM_Proxy.OS
                     ' m_strOSProxy must already hold host:port from LF_GetOSProxy, because only
                     ' the scheme is added here.
-                    objWebProxy = New System.Net.WebProxy(strProtcol & m_strOSProxy)
+                    objWebProxy = New System.Net.WebProxy("http://" & m_strOSProxy)
                 Case ENM_Proxy.None
                     ' Returning Nothing makes LF_GetHttpWebResponse set HttpWebRequest.Proxy to
                     ' Nothing, so the request goes out with no proxy.
                     objWebProxy = Nothing
                 Case Else
-                    objWebProxy = New System.Net.WebProxy(strProtcol & p_drwMainRow.DMA_PRADD & ":" & p_drwMainRow.DMA_PRPOR)
+                    objWebProxy = New System.Net.WebProxy("http://" & p_drwMainRow.DMA_PRADD & ":" & p_drwMainRow.DMA_PRPOR)
             End Select
 
 
@@ -875,9 +891,9 @@ Partial Public Class CMNF0001
             Else
                 ' The balloon timeout is 10000 ms. The text is kept in m_strBLN_MSG so it can be
                 ' used after the balloon closes.
-                NotifyIcon.ShowBalloonTip(10000, "CrossRide　エラー", "サーバ接続時にエラーが発生しました" & _
-                                                                                Environment.NewLine & "設定を確認してください ", ToolTipIcon.Error)
-                m_strBLN_MSG = NotifyIcon.BalloonTipText
+                m_strBLN_MSG = "サーバ接続時にエラーが発生しました" & _
+                               Environment.NewLine & "設定を確認してください "
+                NotifyIcon.ShowBalloonTip(10000, "CrossRide　エラー", m_strBLN_MSG, ToolTipIcon.Error)
             End If
 
         Catch ex As Exception
@@ -962,9 +978,16 @@ Partial Public Class CMNF0001
             Invoke(dlgResult, blnResult)
 
         Catch ex As Exception
-            ' Exceptions from the server call surface at EndInvoke. They are only logged, so no
-            ' error is shown in that case.
+            ' Exceptions from the server call surface at EndInvoke. They are logged and then
+            ' handled as a failed result.
             m_clsCOMMON.PF_Log(ex, clsCOMMON.Log_Type.Output_EXCEPTION)
+            If dlgResult Is Nothing Then
+                Try
+                    Invoke(New DF_SvResult(AddressOf LF_GetGSWMailInfo_After), False)
+                Catch exInvoke As Exception
+                    m_clsCOMMON.PF_Log(exInvoke, clsCOMMON.Log_Type.Output_EXCEPTION)
+                End Try
+            End If
 
         End Try
 
@@ -1021,7 +1044,7 @@ Partial Public Class CMNF0001
             ' WacSid is written unquoted and WacName quoted. For example, two rows give "(WacSid=3
             ' and WacName='a') or (WacSid=5 and WacName='b')".
             r_strFilter = r_strFilter & _
-                          String.Format("({0}={1} and {2}='{3}')", FLD_WML_WACSID, p_drwInfo(FLD_WML_WACSID), FLD_WML_WACCNM, p_drwInfo(FLD_WML_WACCNM))
+                          String.Format("({0}={1} and {2}='{3}')", FLD_WML_WACSID, p_drwInfo(FLD_WML_WACSID), FLD_WML_WACCNM, p_drwInfo(FLD_WML_WACCNM).ToString().Replace("'", "''"))
         End If
 
     End Sub

@@ -530,7 +530,7 @@ Partial Public Class CMNF0001
             ' A hidden form gets a balloon instead, with a 10000 ms timeout. The balloon text is
             ' kept in m_strBLN_MSG.
             Me.NotifyIcon.ShowBalloonTip(10000, "CrossRide　エラー", strMsg, ToolTipIcon.Error)
-            m_strBLN_MSG = Me.NotifyIcon.BalloonTipText
+            m_strBLN_MSG = strMsg
 
         Catch ex As Exception
             Throw
