@@ -87,6 +87,7 @@ Partial Class CMNF0001
 
                 For Each k As String In keyLocal.GetSubKeyNames()
                     Try
+                        If Not keySub Is Nothing Then keySub.Close()
                         keySub = keyLocal.OpenSubKey(k, False)
 
                         Try
@@ -98,6 +99,7 @@ Partial Class CMNF0001
                         End Try
 
                         'ブラウザパス
+                        If Not keySub Is Nothing Then keySub.Close()
                         keySub = keyLocal.OpenSubKey(k + browserRegistryName, False)
                         browslPath = keySub.GetValue("").ToString.ToLower
                         intTempNo = browslPath.IndexOf(".exe", 1)
