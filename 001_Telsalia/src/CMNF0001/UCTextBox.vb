@@ -16,8 +16,8 @@ Public Class UCTextBox
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, _
                                                ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
-        ' Only the exact Ctrl+V combination is swallowed; returning True marks it handled.
-        If keyData = (Keys.Control Or Keys.V) Then
+        ' Only the exact Ctrl+V and Shift+Insert combinations are swallowed; returning True marks them handled.
+        If keyData = (Keys.Control Or Keys.V) OrElse keyData = (Keys.Shift Or Keys.Insert) Then
 
             '「Ctrl + V」
 
