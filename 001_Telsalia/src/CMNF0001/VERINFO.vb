@@ -54,14 +54,15 @@ Public Class VERINFO
 
             'データセットインスタンス化
             m_dstMainData = New dstCMNF0001
-            ' The file must carry its own schema. A read failure is only logged, and the dialog
-            ' still opens.
-            m_dstMainData.ReadXml(m_strMainDstPass, XmlReadMode.ReadSchema)
 
             lblVersion.Text = "Ver." & m_strVersion
 
             ' The click opens the address shown in the label.
             llbURL.Links(0).LinkData = llbURL.Text
+
+            ' The file must carry its own schema. A read failure is only logged, and the dialog
+            ' still opens.
+            m_dstMainData.ReadXml(m_strMainDstPass, XmlReadMode.ReadSchema)
 
         Catch ex As Exception
             '例外が発生した時の処理
