@@ -98,10 +98,10 @@ Namespace CMNF0001
                 & """>" & Environment.NewLine)
                 p_objMiddleHTML.Append("<input type=""hidden"" name=""CMD"" value=""login"">" & Environment.NewLine)
                 p_objMiddleHTML.Append("<input type=""hidden"" name=""cmn001Userid"" value=""")
-                p_objMiddleHTML.Append(System.Web.HttpUtility.UrlEncode(p_drwMainRow.DMA_IDUSR, System.Text.Encoding.UTF8) _
+                p_objMiddleHTML.Append(System.Web.HttpUtility.HtmlAttributeEncode(p_drwMainRow.DMA_IDUSR) _
                 & """>" & Environment.NewLine)
                 p_objMiddleHTML.Append("<input type=""hidden"" name=""cmn001Passwd"" value=""")
-                p_objMiddleHTML.Append(System.Web.HttpUtility.UrlEncode(p_drwMainRow.DMA_PSWRD, System.Text.Encoding.UTF8) _
+                p_objMiddleHTML.Append(System.Web.HttpUtility.HtmlAttributeEncode(p_drwMainRow.DMA_PSWRD) _
                 & """>" & Environment.NewLine)
                 p_objMiddleHTML.Append("<input type=""hidden"" name=""url"" value=""")
                 p_objMiddleHTML.Append(System.Web.HttpUtility.HtmlAttributeEncode(p_strActionURL) & """>" & Environment.NewLine)
@@ -138,7 +138,9 @@ Namespace CMNF0001
 
                 strUrlKey = "http\shell\open\command"
                 regkey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(strUrlKey, False)
-                strBrowserPath = regkey.GetValue("").ToString().ToLower()
+                Using regkey
+                    strBrowserPath = regkey.GetValue("").ToString().ToLower()
+                End Using
 
                 intfblc = 0
                 intfblc = strBrowserPath.IndexOf(".exe", 1)
