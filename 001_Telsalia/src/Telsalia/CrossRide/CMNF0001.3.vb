@@ -53,6 +53,7 @@ Namespace TELSALIA.CrossRide
                     .Rows.Add(New Object() {"", "既定のブラウザ"})
                     For Each strSubMenu As String In rkeHMENU.GetSubKeyNames()
                         Try
+                            If rkeSHELL IsNot Nothing Then rkeSHELL.Close()
                             rkeSHELL = rkeHMENU.OpenSubKey(strSubMenu, False)
                             Try
                                 strBROKEY = rkeSHELL.GetValue("").ToString()
@@ -61,6 +62,7 @@ Namespace TELSALIA.CrossRide
                                 'ブラウザ名の取得に失敗（成否はエラーログに出力しない）
                             End Try
 
+                            If rkeSHELL IsNot Nothing Then rkeSHELL.Close()
                             rkeSHELL = rkeHMENU.OpenSubKey(strSubMenu & rkePTCOPN, False)
                             strBROVAL = rkeSHELL.GetValue("").ToString.ToLower
                             intLEN = strBROVAL.IndexOf(".exe", 1)
@@ -703,6 +705,7 @@ Namespace TELSALIA.CrossRide
                 End If
 
             Catch ex As Exception
+                clsCOMMON.WriteLog(ex, clsCOMMON.Log_Type.Output_EXCEPTION)
                 Return False
             Finally
                 If dstRead IsNot Nothing Then
