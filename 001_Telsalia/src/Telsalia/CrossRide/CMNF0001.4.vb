@@ -641,7 +641,7 @@ Partial Public Class CMNF0001
                                                   "WacSid", _
                                                   p_drwInfo("WacSid"), _
                                                   "WacName", _
-                                                  p_drwInfo("WacName"))
+                                                  p_drwInfo("WacName").ToString().Replace("'", "''"))
 
     End Sub
 
