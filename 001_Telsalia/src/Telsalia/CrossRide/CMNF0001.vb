@@ -159,7 +159,7 @@ Partial Public Class CMNF0001
                 m_strUpdEXEPath = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles), UPDATE_DIRE, UPDATE_EXE)
             Else
                 ' レジストリのInstallPathを使用する
-                strInstallPath = rk.GetValue("InstallPath").ToString
+                strInstallPath = Convert.ToString(rk.GetValue("InstallPath", String.Empty))
                 ' The registry branch puts UPDATE_EXE directly under InstallPath, while the
                 ' default path also adds UPDATE_DIRE.
                 m_strUpdEXEPath = Path.Combine(strInstallPath, UPDATE_EXE)
