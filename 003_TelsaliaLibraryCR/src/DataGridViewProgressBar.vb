@@ -124,7 +124,7 @@ Public Class DataGridViewProgressBarCell
             End If
 
             '実際に描画する範囲
-            valBounds.Offset(cellStyle.Padding.Right, cellStyle.Padding.Top)
+            valBounds.Offset(cellStyle.Padding.Left, cellStyle.Padding.Top)
             valBounds.Width -= cellStyle.Padding.Horizontal
             valBounds.Height -= cellStyle.Padding.Vertical
 
@@ -150,11 +150,11 @@ Public Class DataGridViewProgressBarCell
                     If ProgressBarRenderer.IsSupported Then
                         ProgressBarRenderer.DrawHorizontalBar(graphics, valBounds)
                         ' The chunks sit 3 px inside the bar. The inner width is scaled by the
-                        ' fraction: 104 px gives 100 inner px, and 35% of that is 35 px.
+                        ' fraction: 106 px gives 100 inner px, and 35% of that is 35 px.
                         Dim newValBounds As Rectangle = New Rectangle( _
                             valBounds.Left + 3, _
                             valBounds.Top + 3, _
-                            valBounds.Width - 4, _
+                            valBounds.Width - 6, _
                             valBounds.Height - 6)
                         newValBounds.Width = CInt(Math.Round(newValBounds.Width * fltValue))
                         ProgressBarRenderer.DrawHorizontalChunks(graphics, _
