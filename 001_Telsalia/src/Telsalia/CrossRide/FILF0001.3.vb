@@ -215,7 +215,7 @@ Partial Public Class FILF0001
             LS_StopFileWatcher()
             '***** プロセス終了
             If Me.FileProcess IsNot Nothing Then
-                Me.FileProcess.ForEach(Sub(p) p.Kill())
+                Me.FileProcess.ForEach(Sub(p) If Not p.HasExited Then p.Kill())
                 Me.FileProcess.Clear()
             End If
             ''***** 一時フォルダ内ファイル、フォルダー削除処理 
