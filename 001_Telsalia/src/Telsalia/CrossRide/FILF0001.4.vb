@@ -833,9 +833,9 @@ Namespace TELSALIA.CrossRide
             Try
 
                 '使用不可文字を置換
+                name = name.Replace("\", "￥") '半角の \ は 全角の￥へ
                 Call System.IO.Path.GetInvalidFileNameChars.ToList.ForEach(Sub(ifnc) name = name.Replace(ifnc, String.Empty))
 
-                name = name.Replace("\", "￥") '半角の \ は 全角の￥へ
                 name = Regex.Replace(name, "^\.", "．") '半角の . だったら、全角の．へ
                 name = name.Trim '前後の空白を除去
 
