@@ -22,6 +22,12 @@ Public Class FileManagerTests
             Assert.True(w.Ctl(Of Button)("btnLock").Visible)
             Dim shortcuts = w.Ctl(Of ListView)("lvwShortCut").Items.Cast(Of ListViewItem)
             Assert.Equal({"共有キャビネット/資料/readme.txt"}, shortcuts.Select(Function(i) i.Text))
+
+            ' With no cabinet left, a refresh shows an empty tree and no error.
+            w.Gs.Server.Cabinets.Clear()
+            w.Gs.Server.Users("yamada").Shortcuts.Clear()
+            w.Run(Sub() w.Ctl(Of Button)("btnRefresh").PerformClick())
+            Assert.Empty(w.Tree.Nodes)
         End Using
         Using w As New FileWindow(lockOn:=False)
             Assert.False(w.Ctl(Of Button)("btnLock").Visible)

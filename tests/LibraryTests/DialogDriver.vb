@@ -6,7 +6,7 @@ Friend Class DialogDriver
     Implements IDisposable
 
     Private ReadOnly Steps As New Queue(Of KeyValuePair(Of Type, Action(Of Form)))
-    Private WithEvents Ticker As New Timer With {.Interval = 100}
+    Private WithEvents Ticker As New Timer With {.Interval = 100, .Enabled = True}
     ''' <summary>A step has been taken from the queue and waits to run.</summary>
     Private Busy As Boolean
     ''' <summary>The kinds of form each step acted on, in order.</summary>

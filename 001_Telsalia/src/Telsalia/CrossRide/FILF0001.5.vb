@@ -355,11 +355,13 @@ Partial Public Class FILF0001
                 End Using
 
                 Using tblCabinetList As DataTable = LF_GSGetInfo("api/file/cabinetl.do", GetInfoMode.Cabinet.ToString(), 1, String.Empty)
-                    ' Copied because the Using block disposes the original.
-                    dstInfo.Tables.Add(tblCabinetList.Copy())
-                    For Each drCabinet As DataRow In tblCabinetList.Rows
-                        lstCabinet.Add(drCabinet.Field(Of String)("FcbSid"))
-                    Next
+                    If tblCabinetList IsNot Nothing Then
+                        ' Copied because the Using block disposes the original.
+                        dstInfo.Tables.Add(tblCabinetList.Copy())
+                        For Each drCabinet As DataRow In tblCabinetList.Rows
+                            lstCabinet.Add(drCabinet.Field(Of String)("FcbSid"))
+                        Next
+                    End If
                 End Using
             Else
                 If ActiveCabinet IsNot Nothing Then

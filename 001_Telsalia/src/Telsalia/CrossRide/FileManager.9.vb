@@ -151,9 +151,11 @@ Namespace Telsalia.CrossRide
                     Using dt As DataTable = Gs_Web.ConvertToDataTable(response, "Result", InfoMode.Cabinet.ToString)
                         ' Copies are added because the Using block disposes dt. Tables are named
                         ' after InfoMode, e.g. "Cabinet" or "DirTree_" plus the cabinet SID.
-                        ds.Tables.Add(dt.Copy)
+                        If dt IsNot Nothing Then
+                            ds.Tables.Add(dt.Copy)
 
-                        cabinetSIDs.AddRange(dt.Rows.Cast(Of DataRow).Select(Function(rw) rw.Field(Of String)("FcbSid")))
+                            cabinetSIDs.AddRange(dt.Rows.Cast(Of DataRow).Select(Function(rw) rw.Field(Of String)("FcbSid")))
+                        End If
                     End Using
 
                 Else
