@@ -1058,9 +1058,9 @@ Public Class FILF0002
             r_intBaseIndex = intResult
 
         Else
-            ' Later calls ignore p_strDirSid. When the row has at least r_intBaseIndex matches,
+            ' Later calls ignore p_strDirSid. When the row has r_intBaseIndex matches or fewer,
             ' the last match is used; otherwise r_intBaseIndex itself is returned.
-            If p_drwGsData.Length >= r_intBaseIndex Then
+            If p_drwGsData.Length <= r_intBaseIndex Then
                 intResult = p_drwGsData.Length - 1
             Else
                 intResult = r_intBaseIndex
