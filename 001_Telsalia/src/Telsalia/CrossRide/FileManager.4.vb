@@ -16,7 +16,7 @@ Partial Public Class FileManager
                     .Text = dr.Field(Of String)("FdrName"),
                     .ParentSID = dr.Field(Of String)("FdrParentSid"),
                     .BinarySID = dr.Field(Of String)("BinSid"),
-                    .ElementPath = CType(FindDirNode(dr.Field(Of String)("FdrParentSid")), TreeNode).FullPath & tvwDirectory.PathSeparator & dr.Field(Of String)("FdrName"),
+                    .ElementPath = CType(FindDirNode(dr.Field(Of String)("FdrParentSid")), TreeNode)?.FullPath & tvwDirectory.PathSeparator & dr.Field(Of String)("FdrName"),
                     .IsWritable = CInt(dr.Field(Of String)("WriteKbn")).Equals(0)
                 }
                 ' An FdrKbn of 0 marks a folder. Any other value is a file.
