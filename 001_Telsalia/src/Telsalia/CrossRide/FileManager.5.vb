@@ -108,6 +108,8 @@ Partial Public Class FileManager
 
                 End If
 
+            Catch ex As Exception
+                WriteLog(ex, LogType.Error)
             Finally
                 UnLockForm()
             End Try
