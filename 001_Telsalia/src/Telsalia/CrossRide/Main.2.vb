@@ -494,7 +494,8 @@ Namespace Telsalia.CrossRide
             If Not IsLicenced OrElse ConfigRow Is Nothing OrElse Not UsablePlugins.ContainsKey("schedule") Then Exit Sub
 
             ' Seconds are dropped so that start times and reminder times compare as whole minutes.
-            Dim a_Now As New Date(Now.Year, Now.Month, Now.Day, Now.Hour, Now.Minute, 0)
+            Dim a_Current As Date = Now
+            Dim a_Now As New Date(a_Current.Year, a_Current.Month, a_Current.Day, a_Current.Hour, a_Current.Minute, 0)
             Dim a_RemindDatetimes As New List(Of Date)
 
             Try
