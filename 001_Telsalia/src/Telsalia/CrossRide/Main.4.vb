@@ -58,6 +58,11 @@ Partial Public Class Main
                     End If
 
                 Case ToastTag.Schedule
+                    ' ScheduleDialogs is only touched on the UI thread.
+                    If Me.InvokeRequired Then
+                        Me.Invoke(New Action(Sub() OpenNotifyDialog(args)))
+                        Return
+                    End If
                     ' These argument keys must match the ones written when the schedule toast was
                     ' built. A missing key throws and ends up only in the log.
                     Dim n = New ScheduleItem(args.GetInt("SID"),
