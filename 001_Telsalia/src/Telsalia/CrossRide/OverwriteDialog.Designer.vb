@@ -64,7 +64,7 @@ Partial Public Class OverwriteDialog
         Me.tlpFunc.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.tlpFunc.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
         Me.tlpFunc.Controls.Add(Me.cbxOpCheck, 0, 0)
-        Me.tlpFunc.Controls.Add(Me.btnCancel, 1, 0)
+        Me.tlpFunc.Controls.Add(Me.btnCancel, 2, 0)
         Me.tlpFunc.Controls.Add(Me.btnSkip, 1, 0)
         Me.tlpFunc.Dock = System.Windows.Forms.DockStyle.Top
         Me.tlpFunc.Location = New System.Drawing.Point(3, 72)
