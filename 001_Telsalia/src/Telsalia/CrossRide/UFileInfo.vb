@@ -44,10 +44,13 @@ Public Class UFileInfo
                 _FilePath = value
                 'ファイル名を設定
                 Me.lblFileName.Text = IO.Path.GetFileName(_FilePath)
+                Dim oldImage As Image = Me.btnAppli.BackgroundImage
                 If IO.File.Exists(value) Then
                     Try
                         'ボタンイメージを設定
-                        Me.btnAppli.BackgroundImage = Icon.ExtractAssociatedIcon(_FilePath).ToBitmap
+                        Using ico As Icon = Icon.ExtractAssociatedIcon(_FilePath)
+                            Me.btnAppli.BackgroundImage = ico.ToBitmap
+                        End Using
                     Catch ex As ArgumentException
                         ' ExtractAssociatedIcon throws ArgumentException for paths it cannot read
                         ' an icon from. In that case the generic file image is shown instead.
@@ -57,6 +60,7 @@ Public Class UFileInfo
                     'フォルダの場合
                     Me.btnAppli.BackgroundImage = My.Resources.icon_folder
                 End If
+                If oldImage IsNot Nothing AndAlso oldImage IsNot Me.btnAppli.BackgroundImage Then oldImage.Dispose()
                 Me.btnAppli.BackgroundImageLayout = ImageLayout.Center
             Else
                 _FilePath = ""
