@@ -14,12 +14,12 @@ Public Class UTabControl
     '-----------------------------------------------------------------
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         Const WM_HSCROLL As Integer = &H114
+        MyBase.WndProc(m)
         Select Case m.Msg
             ' Scrolling the tab strip's arrows sends this message without changing the selection.
             Case WM_HSCROLL
                 Call LS_RaiseEventTabPageDisplayChanged()
         End Select
-        MyBase.WndProc(m)
     End Sub
     '-----------------------------------------------------------------
     '機能　：(ローカル) 選択されているタブが変わった時
@@ -37,12 +37,14 @@ Public Class UTabControl
         Dim blnFlg As Boolean = False
         'タブページの座標0をチェック
         For i As Integer = 0 To (Me.TabCount - 1)
-            ' The first index other than the stored one whose tab rectangle starts right of x = 0
-            ' becomes the stored index. The event is raised only when such an index is found, and
-            ' never when there are no tabs.
-            If (Me.GetTabRect(i).X > 0 And i <> m_intLeftPageIndex) Then
-                m_intLeftPageIndex = i
-                blnFlg = True
+            ' The first index whose tab rectangle starts right of x = 0 is the leftmost visible tab.
+            ' It becomes the stored index, and the event is raised only when it differs from the
+            ' stored one, and never when there are no tabs.
+            If (Me.GetTabRect(i).X > 0) Then
+                If (i <> m_intLeftPageIndex) Then
+                    m_intLeftPageIndex = i
+                    blnFlg = True
+                End If
                 Exit For
             End If
         Next i
