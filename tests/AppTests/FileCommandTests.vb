@@ -266,18 +266,25 @@ Public Class FileCommandTests
             w.Run(Sub() w.Ctl(Of Button)("btnUnLock").PerformClick())
             Assert.Equal(-1, w.Item("共有キャビネット/資料/readme.txt").LockUsid)
 
-            ' Another user's lock refuses an upload over the file.
+            ' Another user's lock refuses an upload over the file. Once it is unlocked, uploading
+            ' again sends that file and not the one already added beside it.
             w.Item("共有キャビネット/資料/readme.txt").LockUsid = 102
-            Dim seen As New List(Of String)
+            Dim seen As New List(Of String), refused As String = Nothing
             w.Answer(Of OverwriteDialog)(Sub(f) DirectCast(f.Controls.Find("flpFileInfo", True).Single.Controls(1).Controls.Find("btnFile", True).Single, Button).PerformClick())
             w.Answer(Of UploadDialog)(Sub(f)
                                           w.AnswerMessage("OK", seen)
-                                          w.Answer(Of UploadDialog)(Sub(d) DialogDriver.Click(d, "btnCancel"))
+                                          w.Answer(Of UploadDialog)(Sub(d)
+                                                                        refused = Text(w.Item("共有キャビネット/資料/readme.txt"))
+                                                                        w.Item("共有キャビネット/資料/readme.txt").LockUsid = -1
+                                                                        DialogDriver.Click(d, "btnUpload")
+                                                                    End Sub)
                                           DialogDriver.Click(f, "btnUpload")
                                       End Sub)
-            Drop(w, MakeFile("readme.txt", "mine"))
+            Drop(w, MakeFile("a.txt", "beside"), MakeFile("readme.txt", "mine"))
             Assert.StartsWith("The file is locked by another user.", seen.Single)
-            Assert.NotEqual("mine", Text(w.Item("共有キャビネット/資料/readme.txt")))
+            Assert.NotEqual("mine", refused)
+            Assert.Equal("mine", Text(w.Item("共有キャビネット/資料/readme.txt")))
+            Assert.Equal(1, w.Gs.Server.Nodes.Values.Where(Function(n) n.Name = "a.txt").Count)
         End Using
     End Sub
 

@@ -323,6 +323,10 @@ Public Class UploadDialog
             PresetProgressBar(False)
             For Each info As UploadObjectInfo In UploadObjects
                 Dim progBar As DataGridViewProgressBarCell = ProgressIndex(info)
+                If info.Result Then
+                    progBar.Value = progBar.Maximum
+                    Continue For
+                End If
                 progBar.Value = 1
                 Await Upload(ParentDirectorySID, info, progBar)
                 progBar.Value = progBar.Maximum
@@ -531,7 +535,14 @@ Public Class UploadDialog
                 ' gets the highest SID and is updated, and no match leaves an empty SID and is
                 ' added.
                 If info.Command.HasFlag(UploadCommand.Overwrite) Then
-                    Using source As DataTable = Await GetDirectoryList(info.SID)
+                    Dim listing As DataTable
+                    Try
+                        listing = Await GetDirectoryList(info.SID)
+                    Catch ex4 As CrossRideException
+                        ex4.Source = info.FullName
+                        Throw
+                    End Try
+                    Using source As DataTable = listing
                         folders.ForEach(Sub(f) f.SID = GetMaxSIDInSameName(source, f))
                         files.ForEach(Sub(f) f.SID = GetMaxSIDInSameName(source, f))
                     End Using
