@@ -266,6 +266,7 @@ Namespace TELSALIA.CrossRide
                             End If
                         End If
                     End If
+                    objRegKEY.Close()
                 Else
                     ' キーが存在しない場合は空文字
                     strBrowsersPath = ""
@@ -505,12 +506,13 @@ Namespace TELSALIA.CrossRide
 
                     r_frmMsgInfo = New MSGINFO( _
                         p_strMsgText, p_strCaption, _
-                        p_objMsgIcon, p_objMsgBtns _
+                        p_objMsgIcon, p_objMsgBtns, p_strOptText _
                         )
 
                     ' The dialog is created, shown, disposed and cleared only when none was passed
                     ' in. The caller's variable is therefore Nothing again on return.
                     ShowMessageBox = r_frmMsgInfo.ShowDialog(p_frmOwner)
+                    r_blnOptResult = r_frmMsgInfo.ResultOption
 
                     r_frmMsgInfo.Dispose()
                     r_frmMsgInfo = Nothing
@@ -742,9 +744,9 @@ Namespace TELSALIA.CrossRide
                     ' file. The result therefore starts with that entry and holds every entry
                     ' written after it. The leading newline is removed later by Trim.
                     strLogContent = strLogContent.Substring( _
-                                        strLogContent.LastIndexOf( _
+                                        Math.Max(0, strLogContent.LastIndexOf( _
                                             Environment.NewLine, _
-                                            intSrcIndex(intSrcIndex.Length - 1)))
+                                            intSrcIndex(intSrcIndex.Length - 1))))
 
                     '前の方まで含めない
                     intSrcIndex(0) = strLogContent.IndexOf(LOG_DEBUG)
