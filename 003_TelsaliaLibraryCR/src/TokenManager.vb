@@ -312,11 +312,17 @@ Public Class TokenManager
     End Function
 
     ''' <summary>
-    ''' 親フォームのスレッドで処理する(isInvoke が False、または親フォームが無い場合はこのスレッドで処理する)
+    ''' 親フォームのスレッドで処理する(isInvoke が False、または親フォームが無い場合はこのスレッドで処理する)。
+    ''' 親フォームのスレッドを待つ間は要求のロックを離し、そのスレッドの要求が待ち続けないようにする
     ''' </summary>
     Protected Sub RunOnOwner(action As Action, isInvoke As Boolean)
         If isInvoke AndAlso Owner IsNot Nothing AndAlso Owner.InvokeRequired Then
-            Owner.Invoke(action)
+            Threading.Monitor.Exit(LockHandler)
+            Try
+                Owner.Invoke(action)
+            Finally
+                Threading.Monitor.Enter(LockHandler)
+            End Try
         Else
             action()
         End If

@@ -230,11 +230,16 @@ Public Class MainTests
     Public Sub OneTimePasswordLoginRefusesAWrongCodeThenTakesTheRightOne()
         Using main As New MainWindow
             LoadSettings(main, "suzuki")
-            Dim texts As New List(Of String), dialogs As New List(Of Form)
+            Dim texts As New List(Of String), dialogs As New List(Of Form), answered As New List(Of Boolean)
+            ' A connection test's request while the dialog is open is not held up by the login.
+            main.Session.GSessionURL(True) = main.Session.GSessionURL(False)
+            main.Session.UserID(True) = "yamada"
+            main.Session.Password(True) = "yamada01"
             ' Typed as keys, so the code the server mails has to fit the box.
             Dim code = Sub(f As Form, wrong As Boolean)
                            Dim otp = main.Gs.Server.Users("suzuki").LastOtp
                            dialogs.Add(f)
+                           answered.Add(Task.Run(Sub() main.Session.GetResponse(main.Session.CreateDefaultArgument("api/user/whoami.do?", "GetGSUser", "", True), "", False, False, True)).Wait(10000))
                            DialogDriver.Type(f, "txtOnetimePass", If(wrong, (CInt(otp) + 1) Mod 10000, CInt(otp)).ToString("0000"))
                            DialogDriver.Click(f, "btnAuthenticate")
                        End Sub
@@ -247,6 +252,7 @@ Public Class MainTests
             ' The wrong code is refused with the server's message and the same dialog stays for another try.
             Assert.Equal({"The one-time password is wrong."}, texts)
             Assert.Same(dialogs(0), dialogs(1))
+            Assert.Equal({True, True}, answered)
             Assert.Equal("鈴木 花子", main.Session.UserName(False))
         End Using
     End Sub

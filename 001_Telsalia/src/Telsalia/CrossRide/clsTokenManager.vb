@@ -10,7 +10,8 @@ Public Class clsTokenManager
     Private Const AUTH_TIMEOUT As Integer = 180000
     ''' <summary>
     ''' One lock shared by every instance, so all requests, re-logins and one-time-password dialogs
-    ''' run one at a time across the whole process, main and sub alike.
+    ''' run one at a time across the whole process, main and sub alike, except that a worker thread
+    ''' lets go of it while it waits for a dialog on the UI thread.
     ''' </summary>
     Private Shared _LockHandler As New Object()
     ''' <summary>
@@ -264,7 +265,8 @@ Public Class clsTokenManager
 
         Try
             ' The lock stays held through the retry, the error popup and the one-time-password
-            ' dialog. Other threads calling any request method wait until the user finishes.
+            ' dialog, except that a worker thread lets go of it while it waits on the UI thread.
+            ' Otherwise other threads calling any request method wait until the user finishes.
             Monitor.Enter(_LockHandler)
 
             Try
@@ -292,9 +294,14 @@ Public Class clsTokenManager
                 ' Invoke runs the message box on the UI thread and blocks this thread until the
                 ' box is closed.
                 If Owner.InvokeRequired Then
-                    Owner.Invoke(New Action(Sub()
-                                                clsCOMMON.ShowMessageBox(Owner, errorMessage, "認証エラー", MessageBoxIcon.Error, MessageBoxButtons.OK)
-                                            End Sub))
+                    Monitor.Exit(_LockHandler)
+                    Try
+                        Owner.Invoke(New Action(Sub()
+                                                    clsCOMMON.ShowMessageBox(Owner, errorMessage, "認証エラー", MessageBoxIcon.Error, MessageBoxButtons.OK)
+                                                End Sub))
+                    Finally
+                        Monitor.Enter(_LockHandler)
+                    End Try
                 Else
                     clsCOMMON.ShowMessageBox(Owner, errorMessage, "認証エラー", MessageBoxIcon.Error, MessageBoxButtons.OK)
                 End If
@@ -635,11 +642,16 @@ Public Class clsTokenManager
                             Using frmOTP = New INPPASS(Me, isSub, .Field(Of String)("Token"), .Field(Of String)("SendMailTo"), .Field(Of String)("SendMailFrom"), .Field(Of String)("SendMailSubject"), .Field(Of String)("SendMailDate"))
 
                                 ' The form must be shown on the UI thread. Invoke blocks until the
-                                ' dialog closes, with the lock still held.
+                                ' dialog closes; the lock is let go meanwhile and taken back after.
                                 If Owner.InvokeRequired Then
-                                    Owner.Invoke(New Action(Sub()
-                                                                frmOTP.ShowDialog(Owner)
-                                                            End Sub))
+                                    Monitor.Exit(_LockHandler)
+                                    Try
+                                        Owner.Invoke(New Action(Sub()
+                                                                    frmOTP.ShowDialog(Owner)
+                                                                End Sub))
+                                    Finally
+                                        Monitor.Enter(_LockHandler)
+                                    End Try
 
                                 Else
 
