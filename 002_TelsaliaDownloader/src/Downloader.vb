@@ -169,7 +169,7 @@ Public Class Downloader
             Using p As Process = New Process
                 p.StartInfo.FileName = Path.Combine(Config.DirDestination, MainFileName)
                 p.StartInfo.WorkingDirectory = Config.DirDestination
-                p.StartInfo.Arguments = String.Join(" ", args)
+                p.StartInfo.Arguments = String.Join(" ", args.Select(AddressOf QuoteArgument))
                 p.Start()
             End Using
 
@@ -182,6 +182,25 @@ Public Class Downloader
             ShowErrorMessageBox(Me, OccurredStep.KickMain)
         End Try
     End Sub
+
+    Private Shared Function QuoteArgument(arg As String) As String
+        If arg.Length > 0 AndAlso arg.IndexOfAny({" "c, ControlChars.Tab, """"c}) < 0 Then Return arg
+        Dim sb As New System.Text.StringBuilder("""")
+        Dim backslashes As Integer = 0
+        For Each c As Char In arg
+            If c = "\"c Then
+                backslashes += 1
+            ElseIf c = """"c Then
+                sb.Append("\"c, backslashes * 2 + 1).Append(c)
+                backslashes = 0
+            Else
+                sb.Append("\"c, backslashes).Append(c)
+                backslashes = 0
+            End If
+        Next
+        sb.Append("\"c, backslashes * 2).Append(""""c)
+        Return sb.ToString()
+    End Function
 
     Private Function IsRequiredUpdate(clientPath As String, serverPath As String) As Boolean
         Try
@@ -296,7 +315,7 @@ Public Class Downloader
                     Using p As Process = New Process
                         p.StartInfo.FileName = Updater.Destination
                         p.StartInfo.WorkingDirectory = Updater.DirDestination
-                        p.StartInfo.Arguments = String.Join(" ", args)
+                        p.StartInfo.Arguments = String.Join(" ", args.Select(AddressOf QuoteArgument))
                         p.Start()
                     End Using
 
@@ -342,12 +361,16 @@ Public Class Downloader
             End If
 
             ' HttpWebRequestレスポンスオブジェクトの初期化
-            Using response As HttpWebResponse = CTypeDynamic(Of HttpWebResponse)(Await request.GetResponseAsync),
+            Dim responseTask As Task(Of WebResponse) = request.GetResponseAsync()
+            If Await Task.WhenAny(responseTask, Task.Delay(request.Timeout)) IsNot responseTask Then
+                request.Abort()
+            End If
+            Using response As HttpWebResponse = CTypeDynamic(Of HttpWebResponse)(Await responseTask),
                     rs As Stream = response.GetResponseStream()
 
                 Using fs As New FileStream(destination, FileMode.Create, FileAccess.Write)
                     ' ダウンロードとファイル保存
-                    rs.CopyTo(fs)
+                    Await rs.CopyToAsync(fs)
 
                     ' ファイル書込
                     fs.Flush()

@@ -46,8 +46,9 @@ Public Class DownloaderRunTests
     <Fact>
     Public Sub SameVersionStartsCrossRideWithTheArguments()
         File.Copy(Path.Combine(StandIn.StubsDir, "files", "GsCrossRide_Update.xml"), Path.Combine(Dir, "GsCrossRide_Update.xml"))
-        Run("STARTUP")
-        Assert.Contains("STARTUP", File.ReadAllText(Path.Combine(Dir, "CrossRide.ran")))
+        Run("STARTUP", """my file.txt""")
+        ' An argument with a space reaches it whole.
+        Assert.Contains("STARTUP" & vbTab & "my file.txt" & Environment.NewLine, File.ReadAllText(Path.Combine(Dir, "CrossRide.ran")))
         Assert.False(File.Exists(Path.Combine(Dir, "Updater.ran")))
     End Sub
 
