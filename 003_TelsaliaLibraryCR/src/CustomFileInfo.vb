@@ -44,7 +44,9 @@ Public Class CustomFileInfo
                     Try
                         ' Icon extraction can throw, for example on access errors, so the generic
                         ' file image is used instead.
-                        Me.btnFile.BackgroundImage = Drawing.Icon.ExtractAssociatedIcon(value).ToBitmap
+                        Using ico As Drawing.Icon = Drawing.Icon.ExtractAssociatedIcon(value)
+                            Me.btnFile.BackgroundImage = ico.ToBitmap
+                        End Using
                     Catch ex As Exception
                         Me.btnFile.BackgroundImage = My.Resources.Resources.icon_file
                     End Try
