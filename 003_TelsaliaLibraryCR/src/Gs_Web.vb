@@ -112,12 +112,17 @@ Public Class Gs_Web
                         Return ret
                     ElseIf arg.IsWriteFile Then
                         ' This creates an empty file that is then overwritten. Its path goes to
-                        ' the caller, and nothing here deletes it.
+                        ' the caller, and it is deleted here only when the copy fails.
                         rspFile = IO.Path.GetTempFileName()
-                        Using fs As FileStream = New FileStream(rspFile, FileMode.Create, FileAccess.Write)
-                            rspStream.CopyTo(fs)
-                            fs.Flush()
-                        End Using
+                        Try
+                            Using fs As FileStream = New FileStream(rspFile, FileMode.Create, FileAccess.Write)
+                                rspStream.CopyTo(fs)
+                                fs.Flush()
+                            End Using
+                        Catch
+                            File.Delete(rspFile)
+                            Throw
+                        End Try
 
                         If File.Exists(rspFile) Then
                             Return rspFile

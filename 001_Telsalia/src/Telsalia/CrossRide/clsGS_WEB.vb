@@ -758,12 +758,18 @@ Public Class clsGS_WEB
                         If (p_blnIsWriteFile = True) Then
                             '書き込み処理
                             strTempFilePath = Path.GetTempFileName()
-                            Using wrfile As New FileStream(strTempFilePath, FileMode.Create, FileAccess.Write)
-                                'コピーする
-                                data.CopyTo(wrfile)
-                                wrfile.Flush()
-                                wrfile.Close()
-                            End Using
+                            ' A failed copy deletes the temporary file, since no caller gets its path.
+                            Try
+                                Using wrfile As New FileStream(strTempFilePath, FileMode.Create, FileAccess.Write)
+                                    'コピーする
+                                    data.CopyTo(wrfile)
+                                    wrfile.Flush()
+                                    wrfile.Close()
+                                End Using
+                            Catch
+                                File.Delete(strTempFilePath)
+                                Throw
+                            End Try
                             ' If the temporary file is gone, the result stays empty and the caller
                             ' receives an empty string.
                             If (File.Exists(strTempFilePath) = True) Then
