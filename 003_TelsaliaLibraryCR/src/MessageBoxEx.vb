@@ -258,7 +258,7 @@ Public Class MessageBoxEx
         ' The button row auto-sizes with GrowAndShrink, so a zero size with the right anchor
         ' removed makes it shrink back to just its buttons and checkbox.
         tlpMsgBtns.Size = New Size
-        Dim newSize As New Size(tlpMsgBtns.Width + tlpMsgBtns.Margin.Horizontal, ClientSize.Height - tlpBase.GetRowHeights()(1))
+        Dim newSize As New Size(tlpMsgBtns.Width + tlpMsgBtns.Margin.Horizontal, ClientSize.Height - tlpBase.GetRowHeights()(2))
         ' Enlarges the window to the working area first, so each message is measured with the
         ' whole screen available instead of being wrapped to the current width.
         Size = SystemInformation.WorkingArea.Size
