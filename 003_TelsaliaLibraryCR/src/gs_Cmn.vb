@@ -272,10 +272,9 @@ Public Class Gs_Cmn
                 Return True
             End If
 
-            ' When exactly one path is blank, the files are still reported as equal rather
-            ' than different.
+            ' When exactly one path is blank, the files are reported as different.
             If String.IsNullOrWhiteSpace(pathX) Xor String.IsNullOrWhiteSpace(pathY) Then
-                Return True
+                Return False
             End If
 
             ' ReadWrite sharing lets files that another process holds open still be compared.
