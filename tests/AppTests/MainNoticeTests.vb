@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 
 ''' <summary>
 ''' The main window's reminders and notices, server pages in the browser, version, log folder,
-''' web-mail account lists, start-up entry and licence link (issue: main window notices), with the
+''' web-mail account lists, start-up entry and licence link, with the
 ''' stand-in browser (stubs/browser.sh) chosen in the settings and the stand-in opener (stubs/xdg-open).
 ''' </summary>
 Public Class MainNoticeTests

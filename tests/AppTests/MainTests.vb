@@ -1,5 +1,5 @@
 ''' <summary>
-''' The main window's start, settings, connection test, data fetch and login (issues: app start, main window).
+''' The main window's start, settings, connection test, data fetch and login.
 ''' </summary>
 Public Class MainTests
 
