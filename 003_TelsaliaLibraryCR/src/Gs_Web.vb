@@ -65,7 +65,7 @@ Public Class Gs_Web
             ServicePointManager.ServerCertificateValidationCallback = Function(sender As Object, certificate As X509Certificate, chain As X509Chain, sslPolicyErrors As SslPolicyErrors) sslPolicyErrors = SslPolicyErrors.None
             ServicePointManager.SecurityProtocol = SecurityProtocolType.SystemDefault
 
-            req = CType(WebRequest.CreateHttp(GetURL(arg.RootURL, arg.ApiURL)), HttpWebRequest)
+            req = WebRequest.CreateHttp(GetURL(arg.RootURL, arg.ApiURL))
             req.KeepAlive = False
             req.Timeout = arg.TimeOut
             req.Proxy = arg.Proxy

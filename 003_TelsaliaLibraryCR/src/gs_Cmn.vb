@@ -42,7 +42,7 @@ Public Class Gs_Cmn
     Public Shared Function ShowMessageBoxEx(ByVal owner As Form, ByVal message As String, ByVal caption As String, ByVal icon As MessageBoxIcon) As DialogResult
         ' MessageBoxButtons value 4 is YesNo and 0 is OK, so Question icons get Yes/No buttons
         ' and all others get a single OK.
-        Return ShowMessageBoxEx(owner, message, caption, icon, CType(If(icon.Equals(MessageBoxIcon.Question), 4, 0), MessageBoxButtons), String.Empty, False)
+        Return ShowMessageBoxEx(owner, message, caption, icon, If(icon.Equals(MessageBoxIcon.Question), MessageBoxButtons.YesNo, MessageBoxButtons.OK), String.Empty, False)
     End Function
     Public Shared Function ShowMessageBoxEx(ByVal owner As Form, ByVal message As String, ByVal caption As String, ByVal icon As MessageBoxIcon, ByVal buttons As MessageBoxButtons) As DialogResult
         ' The literal False passed to the ByRef parameter becomes a temporary, so the checkbox
@@ -50,7 +50,7 @@ Public Class Gs_Cmn
         Return ShowMessageBoxEx(owner, message, caption, icon, buttons, String.Empty, False)
     End Function
     Public Shared Function ShowMessageBoxEx(ByVal owner As Form, ByVal message As String, ByVal caption As String, ByVal icon As MessageBoxIcon, ByVal optText As String, ByRef optResult As Boolean) As DialogResult
-        Return ShowMessageBoxEx(owner, message, caption, icon, CType(If(icon.Equals(MessageBoxIcon.Question), 4, 0), MessageBoxButtons), optText, optResult)
+        Return ShowMessageBoxEx(owner, message, caption, icon, If(icon.Equals(MessageBoxIcon.Question), MessageBoxButtons.YesNo, MessageBoxButtons.OK), optText, optResult)
     End Function
 
     ''' <summary>
@@ -73,7 +73,7 @@ Public Class Gs_Cmn
 
 
     Public Shared Function ShowMessageBoxEx(ByRef msgBox As MessageBoxEx, ByVal owner As Form, ByVal message As String, ByVal caption As String, ByVal icon As MessageBoxIcon) As DialogResult
-        Return ShowMessageBoxEx(msgBox, owner, message, caption, icon, CType(If(icon.Equals(MessageBoxIcon.Question), 4, 0), MessageBoxButtons), String.Empty, False)
+        Return ShowMessageBoxEx(msgBox, owner, message, caption, icon, If(icon.Equals(MessageBoxIcon.Question), MessageBoxButtons.YesNo, MessageBoxButtons.OK), String.Empty, False)
     End Function
     Public Shared Function ShowMessageBoxEx(ByRef msgBox As MessageBoxEx, ByVal owner As Form, ByVal message As String, ByVal caption As String, ByVal icon As MessageBoxIcon, ByVal buttons As MessageBoxButtons) As DialogResult
         Return ShowMessageBoxEx(msgBox, owner, message, caption, icon, buttons, String.Empty, False)

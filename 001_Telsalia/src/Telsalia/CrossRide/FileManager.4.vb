@@ -16,7 +16,7 @@ Partial Public Class FileManager
                     .Text = dr.Field(Of String)("FdrName"),
                     .ParentSID = dr.Field(Of String)("FdrParentSid"),
                     .BinarySID = dr.Field(Of String)("BinSid"),
-                    .ElementPath = CType(FindDirNode(dr.Field(Of String)("FdrParentSid")), TreeNode)?.FullPath & tvwDirectory.PathSeparator & dr.Field(Of String)("FdrName"),
+                    .ElementPath = FindDirNode(dr.Field(Of String)("FdrParentSid"))?.FullPath & tvwDirectory.PathSeparator & dr.Field(Of String)("FdrName"),
                     .IsWritable = CInt(dr.Field(Of String)("WriteKbn")).Equals(0)
                 }
                 ' An FdrKbn of 0 marks a folder. Any other value is a file.
@@ -242,7 +242,7 @@ Partial Public Class FileManager
                 If String.IsNullOrWhiteSpace(targetDirName) Then Return
                 ' The parent is the selected tree node's Name, or Nothing if no node is selected.
                 Await ProcCommands(Command.Add Or Command.Directory,
-                                   CType(SelectedTreeNode, TreeNode)?.Name,
+                                   SelectedTreeNode?.Name,
                                    targetDirName)
 
             ElseIf sender Is btnAddFile Then

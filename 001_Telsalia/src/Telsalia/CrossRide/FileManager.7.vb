@@ -19,8 +19,8 @@ Partial Public Class FileManager
     ''' 指定パスの子ディレクトリ、ファイル一覧を選択中リストビューアイテムから作成する
     ''' </summary>
     Private Async Function CreateSelectedItemList(path As String) As Task(Of IEnumerable(Of ListViewItemEx))
-        ' Despite its name, this list collects the files to be downloaded and is the result.
-        Dim dirs As List(Of ListViewItemEx) = New List(Of ListViewItemEx)()
+        ' This list collects the items to be downloaded and is the result.
+        Dim downloadItems As List(Of ListViewItemEx) = New List(Of ListViewItemEx)()
         Dim files As New List(Of ListViewItemEx)
         Dim existItems As New Dictionary(Of ListViewItemEx, String)
         Dim yesYAll As Boolean = False
@@ -32,7 +32,7 @@ Partial Public Class FileManager
             If IsActivatedDirTree Then
                 'ディレクトリツリーによる操作
                 If SelectedTreeNode Is Nothing Then
-                    Return dirs.AsEnumerable
+                    Return downloadItems.AsEnumerable
                 End If
                 Dim itm As New ListViewItemEx With
                         {.Name = SelectedTreeNode.Name, .Text = SelectedTreeNode.Text,
@@ -43,7 +43,7 @@ Partial Public Class FileManager
             Else
                 'リストビューによる操作
                 If SelectedListItems.Count.Equals(0) Then
-                    Return dirs.AsEnumerable
+                    Return downloadItems.AsEnumerable
                 End If
                 For Each item In SelectedListItems
                     If item.IsDirectory Then
@@ -85,22 +85,21 @@ Partial Public Class FileManager
             Next
             If Not String.IsNullOrWhiteSpace(path) Then
                 ' The local path is the one Download writes: path + CreatePath(item).
-                CType(files.ToDictionary(
-                        Function(i) i, Function(i) IO.Path.Combine(path, CreatePath(i))), IEnumerable).
-                        Cast(Of KeyValuePair(Of ListViewItemEx, String)).
+                files.ToDictionary(
+                        Function(i) i, Function(i) IO.Path.Combine(path, CreatePath(i))).
                         Where(Function(kvp) My.Computer.FileSystem.FileExists(kvp.Value)).ToList.
                         ForEach(Sub(kvp) existItems.Add(kvp.Key, kvp.Value))
             End If
             Select Case existItems.Count
                 Case 0
-                    dirs.AddRange(files)
+                    downloadItems.AddRange(files)
                 ' A single clash gets a plain Yes/No, and No drops only that file.
                 Case 1
                     If ShowMessageBoxEx(Me, String.Format(FMT_CONFIRM_OVERWRITE_FIL, existItems.First.Value), "確認", MessageBoxIcon.Question, MessageBoxButtons.YesNo) _
                             .Equals(DialogResult.Yes) Then
-                        dirs.AddRange(files)
+                        downloadItems.AddRange(files)
                     Else
-                        dirs.AddRange(files.Except(existItems.Select(Function(kvp) kvp.Key)))
+                        downloadItems.AddRange(files.Except(existItems.Select(Function(kvp) kvp.Key)))
                     End If
                 Case Is > 1
                     ' Resets the flag so that a "merge all" answer given for directories does not
@@ -110,24 +109,24 @@ Partial Public Class FileManager
                         ' Once yesYAll is true, the remaining clashing files are added without
                         ' asking.
                         If yesYAll OrElse Not existItems.ContainsKey(itm) Then
-                            dirs.Add(itm)
+                            downloadItems.Add(itm)
                         Else
                             Dim result As DialogResult = ShowMessageBoxEx(Me,
                                             String.Format(FMT_CONFIRM_OVERWRITE_FIL, existItems(itm)),
                                             "確認", MessageBoxIcon.Question, MessageBoxButtons.YesNoCancel, "全て上書きする", yesYAll)
                             Select Case result
                                 Case Windows.Forms.DialogResult.Yes
-                                    dirs.Add(itm)
+                                    downloadItems.Add(itm)
                                 ' Cancel discards everything chosen so far, so nothing is
                                 ' downloaded.
                                 Case Windows.Forms.DialogResult.Cancel
-                                    dirs.Clear()
+                                    downloadItems.Clear()
                                     Exit For
                             End Select
                         End If
                     Next
             End Select
-            Return dirs.AsEnumerable
+            Return downloadItems.AsEnumerable
         Catch ex As Exception
             Throw
         End Try

@@ -139,7 +139,7 @@ Namespace Telsalia.CrossRide
                         For Each row As DataRow In dt.Rows
                             ' FileSize arrives in megabytes, e.g. "10" gives 10 × 1048576 =
                             ' 10485760 bytes. If several rows come back, the last row wins.
-                            Me.MaxFileSize = CLng(row.Field(Of String)("FileSize")) * 1048576L
+                            Me.MaxFileSize = CLng(row.Field(Of String)("FileSize")) * FileSizeUnit.MB
                             Me.IsLockable = row.Field(Of String)("LockKbn").Equals("1")
                         Next
                     End Using

@@ -221,7 +221,7 @@ Partial Public Class Main
                             '　ブラウザーパスを取得（レジストリ値から）
                             Using sk = browsersKey.OpenSubKey(bw & REG_KEY_COMMANDS, False)
                                 '　パスのみを抜き出し
-                                browser = If(sk.GetValue(String.Empty), String.Empty).ToString.ToLower.Trim(New Char() {CType("""", Char)}) 'コマンド行からパスを抽出
+                                browser = If(sk.GetValue(String.Empty), String.Empty).ToString.ToLower.Trim(New Char() {""""c}) 'コマンド行からパスを抽出
                             End Using
                             '　OSにファイルが存在するならコンボにアイテム追加
                             If My.Computer.FileSystem.FileExists(browser) Then cdt.AddConnBrowserRow(browser, labelText)

@@ -629,7 +629,7 @@ Partial Public Class Main
                     dtv.Columns.Remove("NoticeFlg")
                     dtv.Columns.Remove("CountM")
                     Using sw As New StringWriter
-                        CType(dtv, DataTable).WriteXml(sw)
+                        dtv.WriteXml(sw)
                         ' Leading whitespace on each line and all line breaks are removed, so the
                         ' XML is stored on one line. For example, "<A>\r\n  <B>" becomes "<A><B>".
                         wMails = Regex.Replace(sw.ToString, "^\s*", String.Empty, RegexOptions.Multiline).Replace(Environment.NewLine, String.Empty)
