@@ -6,7 +6,7 @@ Imports Telsalia.LibraryCR
 Imports Microsoft.Toolkit.Uwp.Notifications
 
 Imports LibCmn = Telsalia.LibraryCR.Gs_Cmn
-Imports LibProxies = Telsalia.LibraryCR.TokenManager
+Imports LibTokenManager = Telsalia.LibraryCR.TokenManager
 Imports LibRegistry = Microsoft.Win32.Registry
 Imports LibWebs = Telsalia.LibraryCR.Gs_Web
 
@@ -250,7 +250,7 @@ Partial Public Class Main
         Try
             'プロキシ値の再判断
             '　既定のプロキシ設定をリセット
-            Call LibProxies.ReloadOsProxySettings()
+            Call LibTokenManager.ReloadOsProxySettings()
 
             'グループID　ユーザーID
             lblUserName.Text = String.Empty
@@ -264,8 +264,8 @@ Partial Public Class Main
             rbnPROX1.Checked = True
             ' ReloadOsProxySettings runs first, so these labels show the current OS proxy values:
             ' index 0 is the address and index 1 is the port.
-            lblPRADD_OS_V.Text = LibProxies.OsProxy(0)         '　値ラベルにOSでの設定値を表示
-            lblPRPOR_OS_V.Text = LibProxies.OsProxy(1)         '　値ラベルにOSでの設定値を表示
+            lblPRADD_OS_V.Text = LibTokenManager.OsProxy(0)         '　値ラベルにOSでの設定値を表示
+            lblPRPOR_OS_V.Text = LibTokenManager.OsProxy(1)         '　値ラベルにOSでの設定値を表示
             txbPRADD.Clear()                            'プロキシアドレス
             txbPRPOR.Clear()                            'ポート
             '　既定の自動更新間隔
