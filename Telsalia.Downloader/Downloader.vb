@@ -295,8 +295,8 @@ Public Class Downloader
                 Else
                     lblStatus.Text = "ダウンロード中 ..."
                     ' アップデーター(Exe)ダウンロード
-                    Dim updateCanceled = Not Await FileDownload(Updater.URI, "UpdaterDL", Updater.Temporary)
-                    If updateCanceled OrElse Not Await FileDownload(Setup.URI, "SetupDL", Setup.Temporary) Then
+                    Dim updaterDownloadFailed = Not Await FileDownload(Updater.URI, "UpdaterDL", Updater.Temporary)
+                    If updaterDownloadFailed OrElse Not Await FileDownload(Setup.URI, "SetupDL", Setup.Temporary) Then
                         Return False
                     End If
 

@@ -243,15 +243,14 @@ Public Class Gs_Web
         Dim wex As WebException = TryCast(ex, WebException)
         If wex Is Nothing Then Return String.Empty
 
-        Dim ewex As WebException = CTypeDynamic(Of WebException)(ex)
-        Select Case ewex.Status
+        Select Case wex.Status
             Case WebExceptionStatus.Timeout
                 Return "操作はタイムアウトになりました。"
             Case WebExceptionStatus.ConnectFailure
                 Return "ネットワークに接続できません。"
             Case WebExceptionStatus.ProtocolError
-                Dim err As HttpWebResponse = CTypeDynamic(Of HttpWebResponse)(ewex.Response)
-                Select Case err.StatusCode
+                Dim httpResponse As HttpWebResponse = CTypeDynamic(Of HttpWebResponse)(wex.Response)
+                Select Case httpResponse.StatusCode
                     Case HttpStatusCode.Unauthorized
                         Return "ユーザIDまたはパスワードが不正です。"
                     Case HttpStatusCode.NotFound

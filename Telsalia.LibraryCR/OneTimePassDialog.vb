@@ -100,17 +100,17 @@ Public Class OneTimePassDialog
         Dim ret As Boolean
         Dim resultStr As String
         Dim sb As New StringBuilder()
-        Dim responseArg As WebRequestArgument
+        Dim requestArg As WebRequestArgument
 
         Try
             Gs_Cmn.WriteLog("ワンタイムパスワード認証", LogType.Info)
             sb.AppendFormat("userid={0}&otPassword={1}", Manager.UserID(IsSub), Me.txtOnetimePass.Text)
-            responseArg = Manager.CreateDefaultArgument("api/cmn/otplogin.do?", String.Format("GSCrossRide v{0}", TokenManager.VersionString), sb.ToString, IsSub)
+            requestArg = Manager.CreateDefaultArgument("api/cmn/otplogin.do?", String.Format("GSCrossRide v{0}", TokenManager.VersionString), sb.ToString, IsSub)
             ' The token obtained when the passcode was requested authorizes this call. The token
             ' it returns replaces the stored one below.
-            responseArg.Token = FirstToken
+            requestArg.Token = FirstToken
 
-            resultStr = Gs_Web.GetHttpWebResponse(responseArg)
+            resultStr = Gs_Web.GetHttpWebResponse(requestArg)
             Using dsSession As DataSet = Gs_Web.ConvertToDataSet(resultStr)
                 If dsSession.Tables.Contains("Result") Then
                     For Each drResult As DataRow In dsSession.Tables("Result").Rows

@@ -348,10 +348,10 @@ Public Class Gs_Cmn
     Public Shared Function FindNotAllowedChar(ByVal input As String) As String
         ' Fast path: text made only of printable ASCII, tab, CR, LF (and "|", which is literal
         ' inside the class) needs no per-element check.
-        Dim InvalidCharRegex As New Regex("^[\u0020-\u007e|\t|\r|\n]+$")
+        Dim asciiOnlyRegex As New Regex("^[\u0020-\u007e|\t|\r|\n]+$")
 
         Try
-            If String.IsNullOrEmpty(input) OrElse InvalidCharRegex.IsMatch(input) = True Then
+            If String.IsNullOrEmpty(input) OrElse asciiOnlyRegex.IsMatch(input) = True Then
                 Return String.Empty
             End If
 

@@ -406,7 +406,7 @@ Public Class FILF0002
     Private Sub bgwUpload_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgwUpload.DoWork
 
         Dim aryUpRow As DataGridViewRow() = DirectCast(e.Argument, DataGridViewRow())
-        Dim intUpError As Integer = 0
+        Dim intUpKind As Integer = 0
         Dim blnIsResult As Boolean
         Dim drwGsData() As DataRow
         Dim intUpdateTgtIdx As Integer
@@ -440,11 +440,11 @@ Public Class FILF0002
 
                 If File.Exists(strLocalPath) Then
                     blnIsResult = LF_GSUpload(intUpdateTgtIdx < 0, strLocalPath, strUpdParentSID)
-                    ' intUpError keeps the highest kind seen: 1 for a file, 2 for a folder. It is
+                    ' intUpKind keeps the highest kind seen: 1 for a file, 2 for a folder. It is
                     ' copied to IsUpload only after the item succeeds. IsUpload thus reads 0 when
                     ' nothing went up, 1 for files only and 2 once a folder went up.
-                    If intUpError < 1 Then
-                        intUpError = 1
+                    If intUpKind < 1 Then
+                        intUpKind = 1
                     End If
                 Else
                     If intUpdateTgtIdx < 0 Then
@@ -452,14 +452,14 @@ Public Class FILF0002
                     Else
                         blnIsResult = LF_UpdateFolder(strUpdParentSID, strLocalPath, intUpdateTgtIdx, intLoop)
                     End If
-                    If intUpError < 2 Then
-                        intUpError = 2
+                    If intUpKind < 2 Then
+                        intUpKind = 2
                     End If
                 End If
 
                 If blnIsResult Then
                     m_strUpErrFilePath = ""
-                    _IsUpload = intUpError
+                    _IsUpload = intUpKind
                     bgwUpload.ReportProgress(9, intLoop)
                 Else
                     ' A False result from a folder step stops the batch. Remaining rows are not
@@ -667,20 +667,20 @@ Public Class FILF0002
     ''' <remarks></remarks>
     Private Function LF_GSGetInfo(ByVal p_strDirSid As String) As DataTable
 
-        Dim strUrl As String
+        Dim strLogContent As String
         Dim strResponseBody As String
         Dim dtbResult As DataTable = Nothing
 
-        strUrl = String.Empty
+        strLogContent = String.Empty
         strResponseBody = String.Empty
 
         Try
 
-            ' strUrl is a multi-line description (title, URL: and POS: lines), not the address.
+            ' strLogContent holds the log's title, URL: and POS: lines.
             ' The address is the second argument.
-            strUrl = String.Format("{0}{1}URL:{2}{1}POS:fdrSid={3}{1}", "ファイル管理情報取得", Environment.NewLine, GS_WEB.GetUrl("api/file/dirlist.do?"), p_strDirSid)
+            strLogContent = String.Format("{0}{1}URL:{2}{1}POS:fdrSid={3}{1}", "ファイル管理情報取得", Environment.NewLine, GS_WEB.GetUrl("api/file/dirlist.do?"), p_strDirSid)
 
-            strResponseBody = TokenManager.GetHttpWebResponse(strUrl, GS_WEB.GetUrl("api/file/dirlist.do?"), "Getfile", System.Text.Encoding.ASCII.GetBytes(String.Format("fdrSid={0}", p_strDirSid)))
+            strResponseBody = TokenManager.GetHttpWebResponse(strLogContent, GS_WEB.GetUrl("api/file/dirlist.do?"), "Getfile", System.Text.Encoding.ASCII.GetBytes(String.Format("fdrSid={0}", p_strDirSid)))
 
             Using dtsGsData As New DataSet
                 Using sr As New System.IO.StringReader(strResponseBody)
@@ -1192,12 +1192,12 @@ Public Class FILF0002
     Private Function LF_GSAddFolder(ByVal p_strParentSID As String, ByVal p_strAddPath As String) As String
 
         Dim strWork As String = String.Empty
-        Dim strURL As String
+        Dim strLogContent As String
         Dim strXmlReturn As String
         Dim strPostdata As New System.Text.StringBuilder
         Dim doc As New System.Xml.XmlDocument
 
-        strURL = String.Empty
+        strLogContent = String.Empty
         strXmlReturn = String.Empty
 
         Try
@@ -1206,9 +1206,9 @@ Public Class FILF0002
             ' The folder name is URL-encoded as UTF-8, which keeps the body plain ASCII for the
             ' Encoding.ASCII conversion below. The parent SID goes in as is.
             strPostdata.AppendFormat("fdrParentSid={0}&fdrName={1}", p_strParentSID, HttpUtility.UrlEncode(Path.GetFileName(p_strAddPath), System.Text.Encoding.UTF8))
-            strURL = String.Format("{0}{1}URL:{2}{1}POS:{3}", "ファイル管理フォルダ追加", Environment.NewLine, GS_WEB.GetUrl("api/file/addfolder.do?"), strPostdata.ToString)
+            strLogContent = String.Format("{0}{1}URL:{2}{1}POS:{3}", "ファイル管理フォルダ追加", Environment.NewLine, GS_WEB.GetUrl("api/file/addfolder.do?"), strPostdata.ToString)
 
-            strXmlReturn = TokenManager.GetHttpWebResponse(strURL, GS_WEB.GetUrl("api/file/addfolder.do?"), "file", System.Text.Encoding.ASCII.GetBytes(strPostdata.ToString))
+            strXmlReturn = TokenManager.GetHttpWebResponse(strLogContent, GS_WEB.GetUrl("api/file/addfolder.do?"), "file", System.Text.Encoding.ASCII.GetBytes(strPostdata.ToString))
 
             If Not String.IsNullOrWhiteSpace(strXmlReturn) Then
 
@@ -1246,12 +1246,12 @@ Public Class FILF0002
 
         Dim blnResult As Boolean = False
         Dim psdGSData As New System.Text.StringBuilder
-        Dim strURL As String
+        Dim strLogContent As String
         Dim strXmlReturn As String
         Dim strWork As String = String.Empty
         Dim doc As New System.Xml.XmlDocument
 
-        strURL = String.Empty
+        strLogContent = String.Empty
         strXmlReturn = String.Empty
 
         Try
@@ -1269,9 +1269,9 @@ Public Class FILF0002
                     pdp.AddFile("uploadFile", p_strUpPath)
                 End If
 
-                strURL = String.Format("{0}{1}URL:{2}{1}POS:{3}{1}", "ファイル管理ファイルアップロード", Environment.NewLine, GS_WEB.GetUrl(If(p_blnIsAdd, "api/file/add.do?", "api/file/update.do?")), pdp.ToString)
+                strLogContent = String.Format("{0}{1}URL:{2}{1}POS:{3}{1}", "ファイル管理ファイルアップロード", Environment.NewLine, GS_WEB.GetUrl(If(p_blnIsAdd, "api/file/add.do?", "api/file/update.do?")), pdp.ToString)
 
-                strXmlReturn = TokenManager.Upload(strURL, GS_WEB.GetUrl(If(p_blnIsAdd, "api/file/add.do?", "api/file/update.do?")), "Uploadfile", pdp)
+                strXmlReturn = TokenManager.Upload(strLogContent, GS_WEB.GetUrl(If(p_blnIsAdd, "api/file/add.do?", "api/file/update.do?")), "Uploadfile", pdp)
 
                 If Not String.IsNullOrWhiteSpace(strXmlReturn) Then
                     doc.XmlResolver = Nothing

@@ -157,23 +157,23 @@ Partial Public Class FileManager
         ' errMsg stays empty until the download starts, so an earlier CrossRideException is shown
         ' with an empty message.
         Dim errMsg As String = String.Empty
-        Dim dsFiles As IEnumerable(Of ListViewItemEx) = Nothing
+        Dim targetItems As IEnumerable(Of ListViewItemEx) = Nothing
 
         Try
 
             If Not cmd.HasFlag(Command.Open) AndAlso Not cmd.HasFlag(Command.Save) Then Exit Function
 
             ' 選択されているファイルをリストアップ
-            If IsActivatedShortCutList Then dsFiles = SelectedShortCutItems.ToList Else dsFiles = Await CreateSelectedItemList(dirPath)
+            If IsActivatedShortCutList Then targetItems = SelectedShortCutItems.ToList Else targetItems = Await CreateSelectedItemList(dirPath)
 
-            If If(dsFiles?.Count, 0).Equals(0) Then Exit Function
+            If If(targetItems?.Count, 0).Equals(0) Then Exit Function
 
             LockForm() ' 操作無効化
             SwitchFileWatcher(False) ' 通知停止
 
             errMsg = MSG_DOWNLOAD_ERR
             ' Files are opened only after every download has finished.
-            Dim dctSaveFilePaths = Await Download(cmd, dirPath, dsFiles)
+            Dim dctSaveFilePaths = Await Download(cmd, dirPath, targetItems)
 
             If cmd.HasFlag(Command.Open) Then dctSaveFilePaths.ToList.ForEach(AddressOf OpenFile) ' ファイルを開く
 

@@ -19,7 +19,7 @@ Namespace Telsalia.CrossRide
                 ' True only when the address bar has controls and none of them is a LinkLabel.
                 ' CreateAddressLinks produces that only in keyword-search mode, where it adds a
                 ' single Label instead of links.
-                Dim hasAddress As Boolean = (flpAddress.Controls.Count > 0 AndAlso flpAddress.Controls.OfType(Of LinkLabel).Count.Equals(0))              '対象パスがルートかどうか
+                Dim isSearchResultView As Boolean = (flpAddress.Controls.Count > 0 AndAlso flpAddress.Controls.OfType(Of LinkLabel).Count.Equals(0))              '対象パスがルートかどうか
 
                 ' With no selected node the fallback 10 makes this False. Otherwise nodes at
                 ' levels 0 to 9 may take a new child directory.
@@ -27,8 +27,8 @@ Namespace Telsalia.CrossRide
                 ' A null FocusedListItem counts as not a directory and not writable.
                 Dim canRename As Boolean = SelectedListItems.Count.Equals(1) AndAlso If(FocusedListItem?.IsDirectory, False) AndAlso If(FocusedListItem?.IsWritable, False)  'ディレクトリで必ず１つ選択
 
-                Dim canLock As Boolean = SelectedListItems.Any(Function(i) i.IsDirectory)                                                               '選択時ディレクトリ
-                Dim canOpen As Boolean = SelectedListItems.Any(Function(i) i.IsFile)                                                                    '選択時ファイル
+                Dim hasDirectorySelected As Boolean = SelectedListItems.Any(Function(i) i.IsDirectory)                                                               '選択時ディレクトリ
+                Dim hasFileSelected As Boolean = SelectedListItems.Any(Function(i) i.IsFile)                                                                    '選択時ファイル
                 ' All returns True on an empty sequence, so the count check is what keeps lock,
                 ' unlock and delete off when nothing is selected.
                 Dim canLockControl As Boolean = If(SelectedListItems.Count > 0, SelectedListItems.All(Function(i) i.IsFile AndAlso i.IsWritable), False) 'ファイルかつ書き込み権のあるアイテムのみ選択
@@ -119,13 +119,13 @@ Namespace Telsalia.CrossRide
 
                     ElseIf (IsActivatedDirList) Then
 
-                        If (tvwDirectory.SelectedNode Is Nothing OrElse hasAddress) OrElse IsWritable = False Then
+                        If (tvwDirectory.SelectedNode Is Nothing OrElse isSearchResultView) OrElse IsWritable = False Then
                             btnAddDir.Enabled = False
                             btnAddFile.Enabled = False
                         ElseIf IsWritable.HasValue Then
                             ' Adding a directory or file from the list is allowed only when
                             ' nothing is selected.
-                            If canLock OrElse canOpen Then
+                            If hasDirectorySelected OrElse hasFileSelected Then
                                 btnAddDir.Enabled = False
                                 btnAddFile.Enabled = False
                             Else
@@ -140,15 +140,15 @@ Namespace Telsalia.CrossRide
 
                         ' When the selection holds a directory, open is always off and download is
                         ' always on, whatever files are also selected.
-                        btnOpen.Enabled = If(canLock, False, canOpen)
-                        btnDownload.Enabled = If(canLock, True, canOpen)
-                        tsmDLS_OpenFile.Enabled = If(canLock, False, canOpen)
-                        tsmDLS_DownloadDir.Enabled = canLock
-                        tsmDLS_Download.Enabled = canOpen
+                        btnOpen.Enabled = If(hasDirectorySelected, False, hasFileSelected)
+                        btnDownload.Enabled = If(hasDirectorySelected, True, hasFileSelected)
+                        tsmDLS_OpenFile.Enabled = If(hasDirectorySelected, False, hasFileSelected)
+                        tsmDLS_DownloadDir.Enabled = hasDirectorySelected
+                        tsmDLS_Download.Enabled = hasFileSelected
 
-                        btnAddShortCut.Enabled = If(canLock, True, canOpen)
+                        btnAddShortCut.Enabled = If(hasDirectorySelected, True, hasFileSelected)
                         btnDeleteShortCut.Enabled = False
-                        tsmDLS_AddShortCut.Enabled = If(canLock, True, canOpen)
+                        tsmDLS_AddShortCut.Enabled = If(hasDirectorySelected, True, hasFileSelected)
 
                         btnLock.Enabled = canLockControl
                         btnUnLock.Enabled = canLockControl
@@ -163,7 +163,7 @@ Namespace Telsalia.CrossRide
                         ' A selection holding any file uses the file layout even if it also holds
                         ' directories. The directory layout applies only when no file is selected,
                         ' and the last layout only when nothing is selected.
-                        If canOpen Then
+                        If hasFileSelected Then
                             tsmDLS_AddDir.Visible = False
                             tsmDLS_DownloadDir.Visible = False
                             tsmDLS_AddFile.Visible = False
@@ -172,7 +172,7 @@ Namespace Telsalia.CrossRide
                             tssDLS_01.Visible = True
                             tsmDLS_RenameDir.Visible = False
                             ' Move is shown only while the address bar is in keyword-search mode.
-                            tsmDLS_MoveDir.Visible = hasAddress
+                            tsmDLS_MoveDir.Visible = isSearchResultView
                             tsmDLS_AddShortCut.Visible = True
                             tssDLS_02.Visible = True
                             tsmDLS_Lock.Visible = IsLockable
@@ -180,7 +180,7 @@ Namespace Telsalia.CrossRide
                             tssDLS_03.Visible = IsLockable
                             tsmDLS_Delete.Visible = True
                         Else
-                            If canLock Then
+                            If hasDirectorySelected Then
                                 tsmDLS_AddDir.Visible = False
                                 tsmDLS_DownloadDir.Visible = True
                                 tsmDLS_AddFile.Visible = False
@@ -329,15 +329,15 @@ Namespace Telsalia.CrossRide
                 Gs_Cmn.ReplaceInvalidName(item.ElementName)
             }
 
-            Dim cabinet As ListViewItemEx = item
+            Dim ancestor As ListViewItemEx = item
             Try
                 ' Walks up through SaveDirs until a ParentSID is not a key there, prepending each
                 ' name. For example, "a.txt" under "Docs" under "Cab" gives Path.Combine("Cab",
                 ' "Docs", "a.txt"). The parent chain in SaveDirs must not loop, or this never
                 ' ends.
-                While SaveDirs.ContainsKey(cabinet.ParentSID)
-                    cabinet = SaveDirs(cabinet.ParentSID)
-                    lst.Insert(0, Gs_Cmn.ReplaceInvalidName(cabinet.ElementName))
+                While SaveDirs.ContainsKey(ancestor.ParentSID)
+                    ancestor = SaveDirs(ancestor.ParentSID)
+                    lst.Insert(0, Gs_Cmn.ReplaceInvalidName(ancestor.ElementName))
                 End While
                 Return IO.Path.Combine(lst.ToArray)
             Catch

@@ -23,7 +23,7 @@ Partial Public Class FileManager
         Dim downloadItems As List(Of ListViewItemEx) = New List(Of ListViewItemEx)()
         Dim files As New List(Of ListViewItemEx)
         Dim existItems As New Dictionary(Of ListViewItemEx, String)
-        Dim yesYAll As Boolean = False
+        Dim applyToAll As Boolean = False
         Try
             ' GetInnerItems records every directory it visits in SaveDirs, so clearing first keeps
             ' directories from an earlier call out of the merge prompts.
@@ -58,7 +58,7 @@ Partial Public Class FileManager
             For Each sid As String In SaveDirs.Keys.ToList
                 ' With no target path there is nothing local to compare against, so every file is
                 ' kept without asking.
-                If yesYAll OrElse String.IsNullOrWhiteSpace(path) Then
+                If applyToAll OrElse String.IsNullOrWhiteSpace(path) Then
                     Exit For
                 End If
                 If Not SaveDirs.ContainsKey(sid) Then
@@ -69,7 +69,7 @@ Partial Public Class FileManager
                     Dim result As DialogResult = ShowMessageBoxEx(Me,
                                         String.Format(FMT_CONFIRM_OVERWRITE_DIR, dirPath),
                                         "確認", MessageBoxIcon.Question, MessageBoxButtons.YesNoCancel,
-                                        "すべて統合する", yesYAll)
+                                        "すべて統合する", applyToAll)
                     Select Case result
                         Case Windows.Forms.DialogResult.No
                             ' No excludes only the files under this directory, and the loop goes
@@ -104,16 +104,16 @@ Partial Public Class FileManager
                 Case Is > 1
                     ' Resets the flag so that a "merge all" answer given for directories does not
                     ' also overwrite every file.
-                    yesYAll = False
+                    applyToAll = False
                     For Each itm In files
-                        ' Once yesYAll is true, the remaining clashing files are added without
+                        ' Once applyToAll is true, the remaining clashing files are added without
                         ' asking.
-                        If yesYAll OrElse Not existItems.ContainsKey(itm) Then
+                        If applyToAll OrElse Not existItems.ContainsKey(itm) Then
                             downloadItems.Add(itm)
                         Else
                             Dim result As DialogResult = ShowMessageBoxEx(Me,
                                             String.Format(FMT_CONFIRM_OVERWRITE_FIL, existItems(itm)),
-                                            "確認", MessageBoxIcon.Question, MessageBoxButtons.YesNoCancel, "全て上書きする", yesYAll)
+                                            "確認", MessageBoxIcon.Question, MessageBoxButtons.YesNoCancel, "全て上書きする", applyToAll)
                             Select Case result
                                 Case Windows.Forms.DialogResult.Yes
                                     downloadItems.Add(itm)

@@ -155,7 +155,7 @@ Partial Public Class FileManager
         Dim doc = New XmlDocument
         Dim commandUrl As String
         Dim category As String
-        Dim bid As String
+        Dim userAgentTag As String
         Dim options As String
         Dim args As WebRequestArgument
         Dim log As String
@@ -165,7 +165,7 @@ Partial Public Class FileManager
             If mode.HasFlag(Command.Shortcut) Then
                 commandUrl = "api/file/shortcut.do?"
                 category = "ファイル管理(ショートカット設定)"
-                bid = "shortcut"
+                userAgentTag = "shortcut"
                 ' Add gives shcKbn=1 and no Add gives shcKbn=0, as in "fdrSid={0}&shcKbn=1".
                 options = "fdrSid={0}&shcKbn=" & If(mode.HasFlag(Command.Add), 1, 0)
             Else
@@ -177,7 +177,7 @@ Partial Public Class FileManager
                     commandUrl = If(mode.HasFlag(Command.Add), "api/file/lock.do?", "api/file/unlock.do?")
                 End If
                 category = "ファイル管理(ファイル設定)"
-                bid = "file"
+                userAgentTag = "file"
                 options = "fdrSid={0}"
                 ' UrlEncode turns braces into %7b/%7d, so the comment cannot disturb the {0}
                 ' placeholder filled by AppendFormat below.
@@ -193,7 +193,7 @@ Partial Public Class FileManager
                 ' The item's Name is used as the fdrSid.
                 sb.AppendFormat(options, item.Name)
 
-                args = TokenManager.CreateDefaultArgument(commandUrl, bid, sb.ToString(), False)
+                args = TokenManager.CreateDefaultArgument(commandUrl, userAgentTag, sb.ToString(), False)
                 log = TokenManager.ToLogStringWithPOS(
                         category,
                         commandUrl,

@@ -93,7 +93,7 @@ Partial Public Class FileManager
     Private Async Function Download(mode As Command, basePath As String, items As IEnumerable(Of ListViewItemEx)) As Task(Of Dictionary(Of ListViewItemEx, String))
 
         '返却用辞書
-        Dim zips = New Dictionary(Of ListViewItemEx, String)
+        Dim savedPaths = New Dictionary(Of ListViewItemEx, String)
 
         '重複防止用
         Dim saved = New List(Of String)
@@ -115,7 +115,7 @@ Partial Public Class FileManager
                 Dim reProcDiv = DialogResult.Retry
 
                 'ダウンロード先パス生成
-                Dim fileName As String = Path.Combine(basePath,
+                Dim destPath As String = Path.Combine(basePath,
                             If(mode.HasFlag(Command.Open), itm.Name, String.Empty),
                             CreatePath(itm))
 
@@ -195,30 +195,30 @@ Partial Public Class FileManager
                     'コピー元データが存在する場合
                     Try
                         'ダウンロード先DIR不在時の作成
-                        If Not My.Computer.FileSystem.DirectoryExists(Path.GetDirectoryName(fileName)) Then
-                            My.Computer.FileSystem.CreateDirectory(Path.GetDirectoryName(fileName))
+                        If Not My.Computer.FileSystem.DirectoryExists(Path.GetDirectoryName(destPath)) Then
+                            My.Computer.FileSystem.CreateDirectory(Path.GetDirectoryName(destPath))
                         End If
 
                         'ダウンロード先ファイルの存在チェック
-                        If saved.Contains(fileName) Then
+                        If saved.Contains(destPath) Then
                             'ファイルが既に同名である場合、重複防止のためにファイル名を変更する
-                            fileName = Gs_Cmn.CreateUniquePath(fileName)
+                            destPath = Gs_Cmn.CreateUniquePath(destPath)
                         End If
 
                         'ファイルコピー処理
                         Try
                             ' The saved list only guards against names written in this call. A
                             ' file already on disk at that path is overwritten.
-                            My.Computer.FileSystem.CopyFile(tempName, fileName, True)
+                            My.Computer.FileSystem.CopyFile(tempName, destPath, True)
                             'ダウンロードしたファイル名を記録
-                            saved.Add(fileName)
+                            saved.Add(destPath)
 
                         Catch ioex As IOException
                             '(Exception)対象ファイルは既にロック中のため上書きコピーできない場合
                             Gs_Cmn.WriteLog(ioex, LogType.Warning)
                             ' A failed copy is reported but does not stop the loop, and the item
                             ' is still recorded with this path.
-                            Dim fname As String = Path.GetFileName(fileName)
+                            Dim fname As String = Path.GetFileName(destPath)
                             Gs_Cmn.ShowMessageBoxEx(Me, String.Format("{0} は既に開いています。", fname), "エラー", MessageBoxIcon.Error)
 
                         Catch ex As Exception
@@ -236,17 +236,17 @@ Partial Public Class FileManager
                     End Try
 
                     'コピー元データが存在する場合、処理済リストに追加
-                    zips.Add(itm, fileName)
+                    savedPaths.Add(itm, destPath)
 
                 End If
 
             Next
 
             '正常終了時、処理済リストを戻り値として返却
-            Return zips
+            Return savedPaths
 
         Catch ex As Exception
-            zips.Clear()
+            savedPaths.Clear()
             Throw
         End Try
 

@@ -106,8 +106,8 @@ Partial Public Class FileManager
         ' Without a selected folder the drop is ignored.
         If SelectedTreeNode Is Nothing Then Exit Sub
 
-        Dim IsOverwriteAll As Boolean = False
-        Dim OverwriteCommand As UploadCommand = 0
+        Dim applyToRest As Boolean = False
+        Dim rememberedCommand As UploadCommand = 0
 
         Try
             '複数ファイルに対して処理
@@ -133,11 +133,11 @@ Partial Public Class FileManager
 
                         If Duplications.Count.Equals(0) Then '一致するものがない場合、追加処理として登録
                             targetInfo.Command = UploadCommand.NewRegist
-                        ElseIf IsOverwriteAll AndAlso Duplications.Count.Equals(1) Then '上書き全てにチェックされている場合、上書き処理に変換する
-                            targetInfo.Command = OverwriteCommand
+                        ElseIf applyToRest AndAlso Duplications.Count.Equals(1) Then '上書き全てにチェックされている場合、上書き処理に変換する
+                            targetInfo.Command = rememberedCommand
                             ' A command with the Add flag gets an empty SID so it is stored as a
                             ' new entry. Otherwise it targets the matching row's FdrSid.
-                            targetInfo.SID = If(OverwriteCommand.HasFlag(UploadCommand.NewRegist), String.Empty, Duplications.First.Field(Of String)("FdrSid"))
+                            targetInfo.SID = If(rememberedCommand.HasFlag(UploadCommand.NewRegist), String.Empty, Duplications.First.Field(Of String)("FdrSid"))
                             confirmTargetCount = confirmTargetCount - 1
                         Else
 
@@ -147,10 +147,10 @@ Partial Public Class FileManager
                                 Activate()
                                 Select Case dialog.ShowDialog(Me)
                                     Case DialogResult.OK
-                                        OverwriteCommand = dialog.Result
+                                        rememberedCommand = dialog.Result
                                         targetInfo.Command = dialog.Result
                                         targetInfo.SID = dialog.OverwriteSID
-                                        IsOverwriteAll = dialog.SelectedOption
+                                        applyToRest = dialog.SelectedOption
                                     Case DialogResult.Cancel
                                         ' Cancel ends the whole drop. Nothing is uploaded,
                                         ' including items already decided.
@@ -158,7 +158,7 @@ Partial Public Class FileManager
                                     Case DialogResult.Ignore
                                         ' Ignore leaves this item at None so it is skipped, and
                                         ' clears "apply to all".
-                                        IsOverwriteAll = False
+                                        applyToRest = False
                                 End Select
 
                                 confirmTargetCount = confirmTargetCount - 1

@@ -1,4 +1,4 @@
-Imports Telsalia.LibraryCr
+Imports Telsalia.LibraryCR
 Imports System.IO
 Imports System.Windows.Forms.ListViewItem
 

@@ -115,15 +115,15 @@ Partial Public Class Main
     ''' <returns>使用するブラウザのパス</returns>
     ''' <remarks></remarks>
     Public Function GetBrowserPath() As String
-        Dim path As Config.ConnBrowserRow
+        Dim browserRow As Config.ConnBrowserRow
 
         Try
             If (ConfigRow Is Nothing OrElse cmbBROWS.DataSource Is Nothing) Then Return String.Empty
 
             ' The browser is matched by Name against DMA_BROWS and the first match wins. No match
             ' yields an empty path, which means the default browser.
-            path = CTypeDynamic(Of Config.ConnBrowserDataTable)(cmbBROWS.DataSource).Where(Function(rw) Object.Equals(rw.Name, ConfigRow.DMA_BROWS)).FirstOrDefault()
-            If (path IsNot Nothing) Then Return path.Path
+            browserRow = CTypeDynamic(Of Config.ConnBrowserDataTable)(cmbBROWS.DataSource).Where(Function(rw) Object.Equals(rw.Name, ConfigRow.DMA_BROWS)).FirstOrDefault()
+            If (browserRow IsNot Nothing) Then Return browserRow.Path
 
             Return String.Empty
         Catch

@@ -241,8 +241,8 @@ Namespace Telsalia.CrossRide
 
         Private Sub BtnVersion_Click(sender As Object, e As System.EventArgs) Handles btnVersion.Click
             Try
-                Using dlgDate As New VERINFO(TokenManager.VersionString)
-                    dlgDate.ShowDialog(Me)
+                Using dlgVersion As New VERINFO(TokenManager.VersionString)
+                    dlgVersion.ShowDialog(Me)
                 End Using
             Catch ex As Exception
                 Gs_Cmn.WriteLog(ex, LogType.Error)

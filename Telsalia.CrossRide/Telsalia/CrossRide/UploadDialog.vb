@@ -258,10 +258,10 @@ Public Class UploadDialog
             If parent Is Nothing Then Return String.Empty
             ' Single quotes are doubled so names containing them do not break the DataTable filter
             ' expression. FdrKbn is 1 for files and 0 for folders.
-            Dim folders = parent.Select(String.Format("{0} = '{1}' And {2} = '{3}'", "FdrKbn", If(info.IsFile, 1, 0), "FdrName", info.Name?.Replace("'", "''")))
+            Dim sameNameRows = parent.Select(String.Format("{0} = '{1}' And {2} = '{3}'", "FdrKbn", If(info.IsFile, 1, 0), "FdrName", info.Name?.Replace("'", "''")))
             ' FdrSid is compared as an integer, so "10" ranks above "9". A non-numeric SID makes
             ' CInt throw.
-            Dim order = From rw In folders Select i = CInt(rw.Field(Of String)("FdrSid")) Order By i Descending
+            Dim order = From rw In sameNameRows Select i = CInt(rw.Field(Of String)("FdrSid")) Order By i Descending
             If order.Count > 0 Then Return order.First.ToString()
             Return String.Empty
         Catch ex As Exception
@@ -370,8 +370,8 @@ Public Class UploadDialog
     Private Async Function OverwriteCheck(ByVal source As IEnumerable(Of String)) As Task(Of IEnumerable(Of UploadObjectInfo))
         Try
             Dim uploadList As New List(Of UploadObjectInfo)
-            Dim singleOption As Boolean = False
-            Dim singleCmd As UploadCommand = UploadCommand.None
+            Dim applyToRest As Boolean = False
+            Dim rememberedCommand As UploadCommand = UploadCommand.None
             If source Is Nothing OrElse source.Count.Equals(0) Then
                 Return New List(Of UploadObjectInfo)
             Else
@@ -388,7 +388,7 @@ Public Class UploadDialog
                         ' This is the number of clashing items still to come after the current
                         ' one, passed to the dialog. With 4 clashes it starts at 3 and drops by
                         ' one for each clash handled.
-                        Dim withoutOption As Integer = uploadList.Where(Function(f) targetFolder.Select(String.Format("{0} = '{1}' And {2} = '{3}'", "FdrKbn", If(f.IsFile, 1, 0), "FdrName", f.Name?.Replace("'", "''"))).Count > 0).Count - 1
+                        Dim remainingConflicts As Integer = uploadList.Where(Function(f) targetFolder.Select(String.Format("{0} = '{1}' And {2} = '{3}'", "FdrKbn", If(f.IsFile, 1, 0), "FdrName", f.Name?.Replace("'", "''"))).Count > 0).Count - 1
                         Dim isSingle As Boolean = uploadList.Count.Equals(1)
                         For Each targetInfo As UploadObjectInfo In uploadList
                             Dim dr As DataRow() = targetFolder.Select(String.Format("{0} = '{1}' And {2} = '{3}'", "FdrKbn", If(targetInfo.IsFile, 1, 0), "FdrName", targetInfo.Name?.Replace("'", "''")))
@@ -396,25 +396,25 @@ Public Class UploadDialog
                                 'アップロード対象と同一名のデータが存在しない場合は新規追加
                                 targetInfo.Command = UploadCommand.NewRegist
                                 Continue For
-                            ElseIf (singleOption AndAlso dr.Count.Equals(1)) Then
+                            ElseIf (applyToRest AndAlso dr.Count.Equals(1)) Then
                                 '前のオプションに合わせる
-                                targetInfo.Command = singleCmd
+                                targetInfo.Command = rememberedCommand
                                 ' A new-registration choice needs an empty SID so Upload adds
                                 ' rather than updates. Otherwise the single match's SID is
                                 ' overwritten.
-                                targetInfo.SID = If(singleCmd.HasFlag(UploadCommand.NewRegist), String.Empty, dr.First.Field(Of String)("FdrSid"))
-                                withoutOption -= 1
+                                targetInfo.SID = If(rememberedCommand.HasFlag(UploadCommand.NewRegist), String.Empty, dr.First.Field(Of String)("FdrSid"))
+                                remainingConflicts -= 1
                                 Continue For
                             End If
-                            Using dlg As New OverwriteDialog(Me.ParentDirectoryPath, targetInfo, dr, isSingle, withoutOption)
+                            Using dlg As New OverwriteDialog(Me.ParentDirectoryPath, targetInfo, dr, isSingle, remainingConflicts)
                                 ' The form is activated before the clash dialog is shown over it.
                                 Me.Activate()
                                 Select Case dlg.ShowDialog(Me)
                                     Case System.Windows.Forms.DialogResult.OK
-                                        singleCmd = dlg.Result
+                                        rememberedCommand = dlg.Result
                                         targetInfo.Command = dlg.Result
                                         targetInfo.SID = dlg.OverwriteSID
-                                        singleOption = dlg.SelectedOption
+                                        applyToRest = dlg.SelectedOption
                                     Case System.Windows.Forms.DialogResult.Cancel
                                         ' Cancel drops the whole batch, so none of the picked
                                         ' items are added.
@@ -422,9 +422,9 @@ Public Class UploadDialog
                                     Case System.Windows.Forms.DialogResult.Ignore
                                         ' Skipped items keep Command None and are filtered out on
                                         ' return. A skip also ends any remembered choice.
-                                        singleOption = False
+                                        applyToRest = False
                                 End Select
-                                withoutOption -= 1
+                                remainingConflicts -= 1
                             End Using
                         Next
                     End If

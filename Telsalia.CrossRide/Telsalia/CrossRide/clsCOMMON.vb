@@ -566,7 +566,7 @@ Namespace TELSALIA.CrossRide
         Public Shared Sub WriteLog(ByVal p_objLog As Object, Optional ByVal p_objLog_Type As Log_Type = Log_Type.Output_Debug)
 
             Dim strType As String = String.Empty
-            Dim strLogDate As String = String.Empty
+            Dim strLogLine As String = String.Empty
 
             Try
 
@@ -614,14 +614,14 @@ Namespace TELSALIA.CrossRide
                 strWriteBuffer(4) = Environment.NewLine
 
                 'コンソールに書き出し
-                strLogDate = String.Concat(strWriteBuffer)
+                strLogLine = String.Concat(strWriteBuffer)
                 ' WriteLine adds another newline after the one already in the buffer, so the
                 ' console shows a blank line between entries.
-                System.Console.WriteLine(strLogDate)
+                System.Console.WriteLine(strLogLine)
 
                 'ログファイルに書き込み
                 Using swLogFile As New System.IO.StreamWriter(SystemLogFilePath, True)
-                    swLogFile.Write(strLogDate)
+                    swLogFile.Write(strLogLine)
                 End Using
 
             Catch ex As Exception
@@ -638,7 +638,7 @@ Namespace TELSALIA.CrossRide
 
             Dim fileList() As String = Nothing
             Dim strFile As String = String.Empty
-            Dim uldSavePath As String = String.Empty
+            Dim strLogFilePath As String = String.Empty
             ' Starting at MaxValue makes the first file that is not skipped the first candidate.
             ' If every file is skipped, the path stays empty, and File.Delete then throws into the
             ' empty Catch.
@@ -659,18 +659,18 @@ Namespace TELSALIA.CrossRide
                 For Each strFile In fileList
 
                     ' ファイルパス取得
-                    uldSavePath = System.IO.Path.Combine(SystemLogFolder, strFile)
+                    strLogFilePath = System.IO.Path.Combine(SystemLogFolder, strFile)
 
                     ' 現在記録中のファイルはスキップ
-                    If uldSavePath.Equals(SystemLogFilePath) Then
+                    If strLogFilePath.Equals(SystemLogFilePath) Then
                         Continue For
                     End If
 
                     ' 作成日時チェック
-                    dtmLogDate = System.IO.File.GetCreationTime(uldSavePath)
+                    dtmLogDate = System.IO.File.GetCreationTime(strLogFilePath)
 
                     If dtmLogDate < dtmDeleteFileDate Then
-                        strDeleteFilePath = uldSavePath
+                        strDeleteFilePath = strLogFilePath
                         dtmDeleteFileDate = dtmLogDate
                     End If
 
