@@ -156,7 +156,7 @@ Public Class Gs_Web
         Try
             Using ds As DataSet = New DataSet()
                 Using sr As StringReader = New StringReader(source)
-                    ds.ReadXml(TryCast(sr, TextReader), XmlReadMode.InferSchema)
+                    ds.ReadXml(sr, XmlReadMode.InferSchema)
                     ' A copy is returned because ds is disposed when the Using block ends.
                     Return ds.Copy
                 End Using
@@ -177,7 +177,7 @@ Public Class Gs_Web
         Try
             Using ds As DataSet = New DataSet()
                 Using sr As StringReader = New StringReader(source)
-                    ds.ReadXml(TryCast(sr, TextReader), XmlReadMode.InferSchema)
+                    ds.ReadXml(sr, XmlReadMode.InferSchema)
                 End Using
 
                 ' Returns Nothing when the XML has no table named target.

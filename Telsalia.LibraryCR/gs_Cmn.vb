@@ -338,7 +338,7 @@ Public Class Gs_Cmn
         ' "/" is floating-point division, so a fraction survives until Ceiling rounds it up.
         ' With a divisor of 1024, 1500 bytes becomes " 2" plus the unit name, and any non-zero
         ' size shows at least 1.
-        Return String.Format("{0}{1:#,##0}{2}", If(preSpace, " ", String.Empty), Math.Ceiling(CDbl(size / CLng(unit))), unit)
+        Return String.Format("{0}{1:#,##0}{2}", If(preSpace, " ", String.Empty), Math.Ceiling(size / CLng(unit)), unit)
     End Function
 
     ''' <summary>

@@ -410,8 +410,7 @@ Namespace Telsalia.CrossRide
                     ' Only the first active directory SID is shown. A missing "DirList_<sid>"
                     ' table is replaced by an empty one, so the list simply stays empty.
                     For Each rw As DataRow In If(source.Tables(String.Format("{0}_{1}", InfoMode.DirList, ActiveDirSIDs.FirstOrDefault)), New DataTable).Rows
-                        Dim item As ListViewItemEx = CreateListViewItem(ActiveDirSIDs.FirstOrDefault, rw)
-                        lvwDirectory.Items.Add(item)
+                        lvwDirectory.Items.Add(CreateListViewItem(ActiveDirSIDs.FirstOrDefault, rw))
                     Next
                     LvwDirectory_ColumnClick(lvwDirectory, New ColumnClickEventArgs(-1))
                 End If

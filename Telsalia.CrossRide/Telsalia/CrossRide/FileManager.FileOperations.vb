@@ -218,8 +218,7 @@ Partial Public Class FileManager
                             Gs_Cmn.WriteLog(ioex, LogType.Warning)
                             ' A failed copy is reported but does not stop the loop, and the item
                             ' is still recorded with this path.
-                            Dim fname As String = Path.GetFileName(destPath)
-                            Gs_Cmn.ShowMessageBoxEx(Me, String.Format("{0} は既に開いています。", fname), "エラー", MessageBoxIcon.Error)
+                            Gs_Cmn.ShowMessageBoxEx(Me, String.Format("{0} は既に開いています。", Path.GetFileName(destPath)), "エラー", MessageBoxIcon.Error)
 
                         Catch ex As Exception
                             Throw

@@ -43,7 +43,7 @@ Partial Public Class FileManager
 
                 ' Only the first selected folder is opened. Its tree node is found by the item's
                 ' Name across all levels.
-                Dim FolderNode As TreeNodeEx = tvwDirectory.Nodes.Find(DirectCast(lvw.SelectedItems.OfType(Of ListViewItemEx)().FirstOrDefault(Function(i) i.IsDirectory), ListViewItem).Name, True).OfType(Of TreeNodeEx).FirstOrDefault
+                Dim FolderNode As TreeNodeEx = tvwDirectory.Nodes.Find(lvw.SelectedItems.OfType(Of ListViewItemEx)().FirstOrDefault(Function(i) i.IsDirectory).Name, True).OfType(Of TreeNodeEx).FirstOrDefault
                 Await RefreshData(FolderNode, InfoMode.DirList, True)
 
                 Exit Sub

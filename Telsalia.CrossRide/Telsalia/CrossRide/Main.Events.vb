@@ -612,8 +612,7 @@ Namespace Telsalia.CrossRide
             Try
                 ' The toast argument string is parsed back into the key/value arguments, which are
                 ' then used to open the matching dialog.
-                Dim ToastArg As ToastArguments = ToastArguments.Parse(e.Argument)
-                OpenNotifyDialog(ToastArg)
+                OpenNotifyDialog(ToastArguments.Parse(e.Argument))
             Catch ex As Exception
                 Gs_Cmn.WriteLog(ex, LogType.Error)
             End Try
@@ -625,8 +624,7 @@ Namespace Telsalia.CrossRide
                 ' open.
                 If nicNotify.Tag Is Nothing Then Exit Sub
 
-                Dim ToastArg As ToastArguments = CTypeDynamic(Of ToastArguments)(nicNotify.Tag)
-                OpenNotifyDialog(ToastArg)
+                OpenNotifyDialog(CTypeDynamic(Of ToastArguments)(nicNotify.Tag))
             Catch ex As Exception
                 Gs_Cmn.WriteLog(ex, LogType.Error)
             End Try
