@@ -1309,8 +1309,8 @@ Public Class FILF0002
     Private Function LF_CheckFileInfo(ByVal p_strPath As String) As Boolean
 
         ' ファイル名と容量の確認を行う
-        If System.IO.Path.GetFileName(p_strPath).Length > 255 Then
-            clsCOMMON.ShowMessageBox(Me, String.Format("ファイル名の長さが{0}文字を超えているため、更新できません。{1}ファイルパス：{2}", 255, Environment.NewLine, p_strPath), "エラー", MessageBoxIcon.Error)
+        If System.IO.Path.GetFileName(p_strPath).Length > clsGS_WEB.FILE_LABEL_MAXLENGTH Then
+            clsCOMMON.ShowMessageBox(Me, String.Format("ファイル名の長さが{0}文字を超えているため、更新できません。{1}ファイルパス：{2}", clsGS_WEB.FILE_LABEL_MAXLENGTH, Environment.NewLine, p_strPath), "エラー", MessageBoxIcon.Error)
             Return False
         End If
         ' MaxFileSizeByte stays 0 unless the caller sets it. The limit applies to every file,

@@ -121,7 +121,7 @@ Partial Public Class FileManager
                                                                            .Text = SelectedTreeNode.Text,                                                       ' ディレクトリ名称
                                                                            .ParentSID = If(SelectedTreeNode.Parent?.Name, String.Empty),                        ' 親ディレクトリSID
                                                                            .ElementPath = String.Concat(SelectedTreeNode.FullPath, tvwDirectory.PathSeparator), ' ディレクトリパス[ディレクトリ情報取得に使用]
-                                                                           .ImageIndex = 3,                                                                     ' イメージインデックス
+                                                                           .ImageIndex = ImageType.FolderList,                                                                     ' イメージインデックス
                                                                            .IsWritable = SelectedTreeNode.IsWritable                                            ' 書込み権限有無[ショートカットへの登録に使用]
                                                                       }}
                     End If

@@ -334,7 +334,7 @@ Partial Public Class FileManager
 
             hwnd = ListView_GetHeader(lvwDirectory.Handle)
             For Each header As ColumnHeader In lvwDirectory.Columns
-                hdi.mask = 4
+                hdi.mask = HDI_FORMAT
                 ' The header is read first so that flags outside the two sort bits are written
                 ' back unchanged.
                 Header_GetItem(hwnd, header.Index, hdi)
@@ -410,7 +410,7 @@ Partial Public Class FileManager
                 If Paths.Any(Function(p) (Not My.Computer.FileSystem.FileExists(p) AndAlso
                                           Not My.Computer.FileSystem.DirectoryExists(p))) Then Exit Sub
                 If Paths.Where(Function(p) My.Computer.FileSystem.DirectoryExists(p)) _
-                        .Any(Function(p) CountDirectoryLv(p) + SelectedTreeNode.Level > 10) Then Exit Sub
+                        .Any(Function(p) CountDirectoryLv(p) + SelectedTreeNode.Level > FILE_ADDDIR_MAXLEVEL) Then Exit Sub
                 e.Effect = DragDropEffects.Copy
             End If
 

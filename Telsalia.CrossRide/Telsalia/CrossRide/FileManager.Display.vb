@@ -23,7 +23,7 @@ Namespace Telsalia.CrossRide
 
                 ' With no selected node the fallback 10 makes this False. Otherwise nodes at
                 ' levels 0 to 9 may take a new child directory.
-                Dim canAddDirectory As Boolean = (If(tvwDirectory.SelectedNode?.Level, 10) < 10)                                                        '階層深度10未満Nodeに追加可
+                Dim canAddDirectory As Boolean = (If(tvwDirectory.SelectedNode?.Level, FILE_ADDDIR_MAXLEVEL) < FILE_ADDDIR_MAXLEVEL)                                                        '階層深度10未満Nodeに追加可
                 ' A null FocusedListItem counts as not a directory and not writable.
                 Dim canRename As Boolean = SelectedListItems.Count.Equals(1) AndAlso If(FocusedListItem?.IsDirectory, False) AndAlso If(FocusedListItem?.IsWritable, False)  'ディレクトリで必ず１つ選択
 
@@ -290,15 +290,15 @@ Namespace Telsalia.CrossRide
                 }
 
                 If CInt(rw.Field(Of String)("FdrKbn")).Equals(0) Then
-                    oItem.ImageIndex = 3
+                    oItem.ImageIndex = ImageType.FolderList
                     oItem.ForeColor = Color.Black
                     oItem.ElementPath &= tvwDirectory.PathSeparator
                 Else
                     If IsLockable AndAlso CInt(rw.Field(Of String)("LockKbn")).Equals(1) Then   '//LockKbn 0:LOCKでない 1:LOCK 2:引受予約
-                        oItem.ImageIndex = 5
+                        oItem.ImageIndex = ImageType.LockList
                         oItem.ForeColor = Color.Red
                     Else
-                        oItem.ImageIndex = 4
+                        oItem.ImageIndex = ImageType.FileList
                         oItem.ForeColor = Color.Black
                     End If
                 End If
@@ -461,8 +461,8 @@ Namespace Telsalia.CrossRide
                             .CabinetSID = cabinet.CabinetSID,
                             .Name = rw.Field(Of String)("FdrSid"),
                             .Text = rw.Field(Of String)("FdrName"),
-                            .ImageIndex = 0,
-                            .SelectedImageIndex = 0,
+                            .ImageIndex = ImageType.Cabinet,
+                            .SelectedImageIndex = ImageType.Cabinet,
                             .IsWritable = cabinet.IsWritable
                         }
                         If isExpanded Then
@@ -475,8 +475,8 @@ Namespace Telsalia.CrossRide
                             .CabinetSID = cabinet.CabinetSID,
                             .Name = rw.Field(Of String)("FdrSid"),
                             .Text = rw.Field(Of String)("FdrName"),
-                            .ImageIndex = 1,
-                            .SelectedImageIndex = 2,
+                            .ImageIndex = ImageType.FolderClose,
+                            .SelectedImageIndex = ImageType.FolderOpen,
                             .IsWritable = cabinet.IsWritable
                         }
                         ' Find searches every cabinet in the tree and takes the first match, so
@@ -552,7 +552,7 @@ Namespace Telsalia.CrossRide
                         .BinarySID = rw.Field(Of String)("BinSid"),
                         .ElementPath = rw.Field(Of String)("FdrPath"),
                         .IsWritable = CInt(rw.Field(Of String)("WriteKbn")).Equals(0),
-                        .ImageIndex = If(CInt(rw.Field(Of String)("FdrKbn")).Equals(0), 6, 7)
+                        .ImageIndex = If(CInt(rw.Field(Of String)("FdrKbn")).Equals(0), ImageType.ShortcutFolder, ImageType.ShortcutFile)
                     }
                     lvwShortCut.Items.Add(oItem)
                 Next

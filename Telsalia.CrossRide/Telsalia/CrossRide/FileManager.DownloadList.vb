@@ -38,7 +38,7 @@ Partial Public Class FileManager
                         {.Name = SelectedTreeNode.Name, .Text = SelectedTreeNode.Text,
                          .ParentSID = If(SelectedTreeNode.Parent?.Name, String.Empty),
                          .ElementPath = $"{SelectedTreeNode.FullPath}{tvwDirectory.PathSeparator}",
-                         .ImageIndex = 3, .IsWritable = SelectedTreeNode.IsWritable}
+                         .ImageIndex = ImageType.FolderList, .IsWritable = SelectedTreeNode.IsWritable}
                 files.AddRange(Await GetInnerItems(itm))
             Else
                 'リストビューによる操作

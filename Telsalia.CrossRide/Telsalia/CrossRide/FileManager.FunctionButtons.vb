@@ -22,7 +22,7 @@ Partial Public Class FileManager
                 ' An FdrKbn of 0 marks a folder. Any other value is a file.
                 If CInt(dr.Field(Of String)("FdrKbn")).Equals(0) Then
                     'フォルダの場合
-                    item.ImageIndex = 3
+                    item.ImageIndex = ImageType.FolderList
                     item.ForeColor = Color.Black
                     ' A trailing separator marks folder paths.
                     item.ElementPath &= tvwDirectory.PathSeparator
@@ -31,11 +31,11 @@ Partial Public Class FileManager
                     ' shown as unlocked otherwise.
                     If IsLockable AndAlso CInt(dr.Field(Of String)("LockKbn")).Equals(1) Then
                         '[  1 ]ロック中であればアイコン切り替え
-                        item.ImageIndex = 5
+                        item.ImageIndex = ImageType.LockList
                         item.ForeColor = Color.Red
                     Else
                         '[  0 ]排他解除状態
-                        item.ImageIndex = 4
+                        item.ImageIndex = ImageType.FileList
                         item.ForeColor = Color.Black
                     End If
                 End If

@@ -74,8 +74,8 @@ Partial Public Class FileManager
                 e.CancelEdit = True
                 Exit Sub
 
-            ElseIf e.Label.Length > 50 Then 'Textの文字数が50文字を超える場合、キャンセル
-                ShowMessageBoxEx(Me, String.Format("{0}文字以内で入力してください。", 50), "エラー", MessageBoxIcon.Error)
+            ElseIf e.Label.Length > FILE_LABEL_DIR_MAXLENGTH Then 'Textの文字数が50文字を超える場合、キャンセル
+                ShowMessageBoxEx(Me, String.Format("{0}文字以内で入力してください。", FILE_LABEL_DIR_MAXLENGTH), "エラー", MessageBoxIcon.Error)
                 e.CancelEdit = True
                 Exit Sub
 

@@ -310,7 +310,7 @@ Namespace Telsalia.CrossRide
             Try
                 ' Only the digits 0–9 and control characters such as Backspace get through. Every
                 ' other key press is discarded.
-                If ((e.KeyChar < Chr(&H30)) OrElse (e.KeyChar > Chr(&H39))) AndAlso Not Char.IsControl(e.KeyChar) Then
+                If ((e.KeyChar < "0"c) OrElse (e.KeyChar > "9"c)) AndAlso Not Char.IsControl(e.KeyChar) Then
                     e.Handled = True
                 End If
             Catch ex As Exception

@@ -125,7 +125,7 @@ Public Class UploadDialog
             '存在しないものは追加しない
             If dragSource.Any(Function(p) Not My.Computer.FileSystem.FileExists(p) AndAlso Not My.Computer.FileSystem.DirectoryExists(p)) Then Exit Sub
             '深さ制限を満たしていない場合は追加しない
-            If dragSource.Where(Function(p) My.Computer.FileSystem.DirectoryExists(p)).Any(Function(p) Gs_Cmn.CountDirectoryLv(p) + Me.ParentDirectoryLv > 10) Then Exit Sub
+            If dragSource.Where(Function(p) My.Computer.FileSystem.DirectoryExists(p)).Any(Function(p) Gs_Cmn.CountDirectoryLv(p) + Me.ParentDirectoryLv > FILE_ADDDIR_MAXLEVEL) Then Exit Sub
             e.Effect = DragDropEffects.Copy
         Catch ex As Exception
             Gs_Cmn.WriteLog(ex, LogType.Error)
@@ -235,9 +235,9 @@ Public Class UploadDialog
             For Each info As UploadObjectInfo In UploadObjects
                 info.Refresh()
                 ' 255 is the name-length limit. Only the first offending path is reported.
-                Dim errFile1 = info.FindOverNameLength(255)
+                Dim errFile1 = info.FindOverNameLength(FILE_LABEL_FIL_MAXLENGTH)
                 If errFile1.Count > 0 Then
-                    Throw New CrossRideException(String.Format(FMT_OVER_FILENAME, 255, errFile1.First.FullName))
+                    Throw New CrossRideException(String.Format(FMT_OVER_FILENAME, FILE_LABEL_FIL_MAXLENGTH, errFile1.First.FullName))
                 End If
                 Dim errFile2 = info.FindOverSizeFiles(MaxFileSize)
                 If errFile2.Count > 0 Then

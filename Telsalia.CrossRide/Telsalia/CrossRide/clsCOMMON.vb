@@ -262,7 +262,7 @@ Namespace TELSALIA.CrossRide
                             ' path is lower-cased.
                             iIndex = strBrowsers.IndexOf(".exe", 1)
                             If iIndex > -1 Then
-                                strBrowsersPath = strBrowsers.Substring(0, (iIndex + 4)).TrimStart(Chr(34))
+                                strBrowsersPath = strBrowsers.Substring(0, (iIndex + 4)).TrimStart(ControlChars.Quote)
                             End If
                         End If
                     End If

@@ -230,20 +230,20 @@ Public Class clsTokenManager
     End Function
 
     Public Function Download(ByVal logContent As String, ByVal url As String, ByVal userAgent As String, ByVal ParamArray postData() As Byte) As String
-        ' Overloads without a timeout use 15000 ms.
-        Return Download(False, logContent, False, url, 15000, userAgent, postData)
+        ' Overloads without a timeout use clsGS_WEB.BASE_TIMEOUT (15000 ms).
+        Return Download(False, logContent, False, url, clsGS_WEB.BASE_TIMEOUT, userAgent, postData)
     End Function
 
     Public Function Download(ByVal isSub As Boolean, ByVal logContent As String, ByVal url As String, ByVal userAgent As String, ByVal ParamArray postData() As Byte) As String
-        Return Download(isSub, logContent, False, url, 15000, userAgent, postData)
+        Return Download(isSub, logContent, False, url, clsGS_WEB.BASE_TIMEOUT, userAgent, postData)
     End Function
 
     Public Function Download(ByVal logContent As String, ByVal isPopupErr As Boolean, ByVal url As String, ByVal userAgent As String, ByVal ParamArray postData() As Byte) As String
-        Return Download(False, logContent, isPopupErr, url, 15000, userAgent, postData)
+        Return Download(False, logContent, isPopupErr, url, clsGS_WEB.BASE_TIMEOUT, userAgent, postData)
     End Function
 
     Public Function Download(ByVal isSub As Boolean, ByVal logContent As String, ByVal isPopupErr As Boolean, ByVal url As String, ByVal userAgent As String, ByVal ParamArray postData() As Byte) As String
-        Return Download(isSub, logContent, isPopupErr, url, 15000, userAgent, postData)
+        Return Download(isSub, logContent, isPopupErr, url, clsGS_WEB.BASE_TIMEOUT, userAgent, postData)
     End Function
 
     Public Function Download(ByVal logContent As String, ByVal url As String, ByVal timeout As Integer, ByVal userAgent As String, ByVal ParamArray postData() As Byte) As String
@@ -336,19 +336,19 @@ Public Class clsTokenManager
     End Function
 
     Public Function Upload(ByVal logContent As String, ByVal url As String, ByVal userAgent As String, ByVal postData As PostDataMultiPart) As String
-        Return Upload(False, logContent, False, url, 15000, userAgent, postData)
+        Return Upload(False, logContent, False, url, clsGS_WEB.BASE_TIMEOUT, userAgent, postData)
     End Function
 
     Public Function Upload(ByVal isSub As Boolean, ByVal logContent As String, ByVal url As String, ByVal userAgent As String, ByVal postData As PostDataMultiPart) As String
-        Return Upload(isSub, logContent, False, url, 15000, userAgent, postData)
+        Return Upload(isSub, logContent, False, url, clsGS_WEB.BASE_TIMEOUT, userAgent, postData)
     End Function
 
     Public Function Upload(ByVal logContent As String, ByVal isPopupErr As Boolean, ByVal url As String, ByVal userAgent As String, ByVal postData As PostDataMultiPart) As String
-        Return Upload(False, logContent, isPopupErr, url, 15000, userAgent, postData)
+        Return Upload(False, logContent, isPopupErr, url, clsGS_WEB.BASE_TIMEOUT, userAgent, postData)
     End Function
 
     Public Function Upload(ByVal isSub As Boolean, ByVal logContent As String, ByVal isPopupErr As Boolean, ByVal url As String, ByVal userAgent As String, ByVal postData As PostDataMultiPart) As String
-        Return Upload(isSub, logContent, isPopupErr, url, 15000, userAgent, postData)
+        Return Upload(isSub, logContent, isPopupErr, url, clsGS_WEB.BASE_TIMEOUT, userAgent, postData)
     End Function
 
     Public Function Upload(ByVal logContent As String, ByVal url As String, ByVal timeout As Integer, ByVal userAgent As String, ByVal postData As PostDataMultiPart) As String
@@ -425,19 +425,19 @@ Public Class clsTokenManager
     End Function
 
     Public Function GetHttpWebResponse(ByVal logContent As String, ByVal url As String, ByVal userAgent As String, ByVal ParamArray postData() As Byte) As String
-        Return GetHttpWebResponse(False, logContent, False, url, 15000, userAgent, postData)
+        Return GetHttpWebResponse(False, logContent, False, url, clsGS_WEB.BASE_TIMEOUT, userAgent, postData)
     End Function
 
     Public Function GetHttpWebResponse(ByVal isSub As Boolean, ByVal logContent As String, ByVal url As String, ByVal userAgent As String, ByVal ParamArray postData() As Byte) As String
-        Return GetHttpWebResponse(isSub, logContent, False, url, 15000, userAgent, postData)
+        Return GetHttpWebResponse(isSub, logContent, False, url, clsGS_WEB.BASE_TIMEOUT, userAgent, postData)
     End Function
 
     Public Function GetHttpWebResponse(ByVal logContent As String, ByVal isPopupErr As Boolean, ByVal url As String, ByVal userAgent As String, ByVal ParamArray postData() As Byte) As String
-        Return GetHttpWebResponse(False, logContent, isPopupErr, url, 15000, userAgent, postData)
+        Return GetHttpWebResponse(False, logContent, isPopupErr, url, clsGS_WEB.BASE_TIMEOUT, userAgent, postData)
     End Function
 
     Public Function GetHttpWebResponse(ByVal isSub As Boolean, ByVal logContent As String, ByVal isPopupErr As Boolean, ByVal url As String, ByVal userAgent As String, ByVal ParamArray postData() As Byte) As String
-        Return GetHttpWebResponse(isSub, logContent, isPopupErr, url, 15000, userAgent, postData)
+        Return GetHttpWebResponse(isSub, logContent, isPopupErr, url, clsGS_WEB.BASE_TIMEOUT, userAgent, postData)
     End Function
 
     Public Function GetHttpWebResponse(ByVal logContent As String, ByVal url As String, ByVal timeout As Integer, ByVal userAgent As String, ByVal ParamArray postData() As Byte) As String
