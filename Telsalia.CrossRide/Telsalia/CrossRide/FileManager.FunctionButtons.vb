@@ -95,10 +95,9 @@ Partial Public Class FileManager
     Private Function GetNewDirectoryName() As String
         Const Caption As String = "フォルダ名を入力してください。"
         Const Title As String = "フォルダ作成"
-        Const MaxSzie As Integer = 50
         Try
             ' The folder name is limited to 50 characters by the input box.
-            Using frm = New InputBoxEx(Caption, True, MaxSzie, My.Resources.icon_folder_close) With {.Text = Title}
+            Using frm = New InputBoxEx(Caption, True, FILE_LABEL_DIR_MAXLENGTH, My.Resources.icon_folder_close) With {.Text = Title}
                 'OKの時、値を返す
                 Return If(frm.ShowDialog(Me).Equals(DialogResult.OK), frm.Result, String.Empty)
             End Using

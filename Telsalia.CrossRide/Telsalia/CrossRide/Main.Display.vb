@@ -7,7 +7,7 @@ Imports Microsoft.Toolkit.Uwp.Notifications
 
 Imports LibCmn = Telsalia.LibraryCR.Gs_Cmn
 Imports LibTokenManager = Telsalia.LibraryCR.TokenManager
-Imports LibRegistry = Microsoft.Win32.Registry
+Imports WinRegistry = Microsoft.Win32.Registry
 Imports LibWebs = Telsalia.LibraryCR.Gs_Web
 
 Namespace Telsalia.CrossRide
@@ -205,7 +205,7 @@ Partial Public Class Main
                 ' The first row has an empty path and means the system default. InitializeConfig
                 ' selects it through SelectedIndex = 0, so it must stay first.
                 cdt.AddConnBrowserRow(String.Empty, "既定のブラウザ")
-                Using browsersKey = LibRegistry.LocalMachine.OpenSubKey(REG_KEY_BROWSERS, False)
+                Using browsersKey = WinRegistry.LocalMachine.OpenSubKey(REG_KEY_BROWSERS, False)
                     'ブラウザー情報のレジストリから表示と値を取得
                     For Each bw As String In browsersKey.GetSubKeyNames
                         Dim browser = String.Empty, labelText = String.Empty    '　ブラウザーパス　情報ラベルテキスト

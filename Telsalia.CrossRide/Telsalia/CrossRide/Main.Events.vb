@@ -50,8 +50,8 @@ Namespace Telsalia.CrossRide
 
             ' The panels are moved into pnlContent, so the hidden tab control is only used to lay
             ' out pages in the designer.
-            For Each dd As Panel In PageIndexes.Values
-                pnlContent.Controls.Add(dd)
+            For Each pagePanel As Panel In PageIndexes.Values
+                pnlContent.Controls.Add(pagePanel)
             Next
 
             'タブを非表示にする
@@ -530,8 +530,8 @@ Namespace Telsalia.CrossRide
                                      For Each d As Date In a_RemindDatetimes
 
                                          If item.StartTime.EqualsByMinute(d) Then
-                                             Dim a_FormTitle As String = item.StartDateTimeString
-                                             ShowBubbleInfo("「" & item.Title & "」" & a_FormTitle & "の" & DateDiff(DateInterval.Minute, LastCheckTime, d) & "分前です。", a_FormTitle & "の予定です。", item)
+                                             Dim a_StartText As String = item.StartDateTimeString
+                                             ShowBubbleInfo("「" & item.Title & "」" & a_StartText & "の" & DateDiff(DateInterval.Minute, LastCheckTime, d) & "分前です。", a_StartText & "の予定です。", item)
                                              Continue For
                                          End If
 
