@@ -11,6 +11,26 @@ Public Class Config
         Tables.Add(Main)
     End Sub
 
+    ''' <summary>
+    ''' Encrypts a saved credential for the current user, so the file holds no plain password or token.
+    ''' </summary>
+    Public Shared Function Protect(text As String) As String
+        If String.IsNullOrEmpty(text) Then Return text
+        Return Convert.ToBase64String(System.Security.Cryptography.ProtectedData.Protect(System.Text.Encoding.UTF8.GetBytes(text), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+    End Function
+
+    ''' <summary>
+    ''' Decrypts what Protect wrote. A value saved before in plain text is returned as it is.
+    ''' </summary>
+    Public Shared Function Unprotect(text As String) As String
+        If String.IsNullOrEmpty(text) Then Return text
+        Try
+            Return System.Text.Encoding.UTF8.GetString(System.Security.Cryptography.ProtectedData.Unprotect(Convert.FromBase64String(text), Nothing, System.Security.Cryptography.DataProtectionScope.CurrentUser))
+        Catch ex As Exception When TypeOf ex Is FormatException OrElse TypeOf ex Is System.Security.Cryptography.CryptographicException
+            Return text
+        End Try
+    End Function
+
     Public Class MainDataTable
         Inherits ConfigTable(Of MainRow)
 
@@ -87,19 +107,19 @@ Public Class Config
 
         Public Property DMA_PSWRD As String
             Get
-                Return GetField(Of String)("DMA_PSWRD")
+                Return Unprotect(GetField(Of String)("DMA_PSWRD"))
             End Get
             Set(value As String)
-                Me("DMA_PSWRD") = value
+                Me("DMA_PSWRD") = Protect(value)
             End Set
         End Property
 
         Public Property DMA_TOKEN As String
             Get
-                Return GetField(Of String)("DMA_TOKEN")
+                Return Unprotect(GetField(Of String)("DMA_TOKEN"))
             End Get
             Set(value As String)
-                Me("DMA_TOKEN") = value
+                Me("DMA_TOKEN") = Protect(value)
             End Set
         End Property
 

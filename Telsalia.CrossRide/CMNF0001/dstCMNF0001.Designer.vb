@@ -1686,13 +1686,13 @@ Partial Public Class dstCMNF0001
         Public Property DMA_PSWRD() As String
             Get
                 Try 
-                    Return CType(Me(Me.tableDT_MAIN.DMA_PSWRDColumn),String)
+                    Return Global.Telsalia.Downloader.Config.Unprotect(CType(Me(Me.tableDT_MAIN.DMA_PSWRDColumn),String))
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException("テーブル 'DT_MAIN' にある列 'DMA_PSWRD' の値は DBNull です。", e)
                 End Try
             End Get
             Set
-                Me(Me.tableDT_MAIN.DMA_PSWRDColumn) = value
+                Me(Me.tableDT_MAIN.DMA_PSWRDColumn) = Global.Telsalia.Downloader.Config.Protect(value)
             End Set
         End Property
         

@@ -89,10 +89,12 @@ Public Class MainTests
             Dim row = MainWindow.Saved()
             Assert.Equal({main.Gs.Address, "yamada", "1", "proxy.example", "3128", "15", "5", "1"},
                          {row.DMA_URL2, row.DMA_IDUSR, row.DMA_PROXY.ToString, row.DMA_PRADD, row.DMA_PRPOR, row.DMA_DTTUT1.ToString, row.DMA_DTTUT2.ToString, row.DMA_FGTUT2.ToString})
+            Assert.DoesNotContain("yamada01", IO.File.ReadAllText(MainWindow.DataXml))
             Assert.Equal("山田 太郎", main.Ctl(Of Label)("lblUserName").Text)
             Using d As New DialogDriver(CloseLicenceDialog())
                 main.Reopen()
             End Using
+            Assert.Equal("yamada01", main.Ctl(Of TextBox)("txbPSWRD").Text)
             Assert.Equal("15", main.Ctl(Of TextBox)("txbDTTUT1").Text)
             Assert.True(main.Ctl(Of RadioButton)("rbnPROX2").Checked)
         End Using
